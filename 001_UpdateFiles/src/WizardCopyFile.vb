@@ -1,0 +1,77 @@
+Imports System.IO
+Imports DevExpress.Utils
+Imports DevExpress.XtraEditors
+
+Public Class WizardCopyFile
+    Dim arguments() As String = Environment.GetCommandLineArgs()
+    Dim UpdateFilesPath As String = Application.StartupPath & "\Update_Files"
+    Dim ResDate As Boolean = False
+    Dim ErrDataStr As String = ""
+    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Try
+            Dim Strng As String = Microsoft.VisualBasic.Command()
+            Dim spName() As String = Strng.Split("$"c)
+            ' The command line is split on "$": the first part must parse as a Boolean and the
+            ' second is earlier error text. If either is missing, the error is swallowed and
+            ' ResDate stays False, so the error page is shown.
+            ResDate = CBool(spName(0))
+            ErrDataStr = spName(1)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Public Sub CopyFile()
+        Dim FilterToCopy() As String = IO.Directory.GetFiles(UpdateFilesPath + "\BelroroFiles")
+        Dim message As String = ""
+        Dim Counter As Integer
+        Dim CounterError As Integer
+        FilesProgressBar.Maximum = FilterToCopy.Count
+        FilesProgressBar.Minimum = 0
+        For Each sourceFile As String In FilterToCopy
+            ' Maps the update file to the installed file, e.g.
+            ' StartupPath\Update_Files\BelroroFiles\a.dll becomes StartupPath\a.dll.
+            Dim oldpath = Replace(sourceFile, UpdateFilesPath + "\BelroroFiles", Application.StartupPath)
+            Try
+                lblFileProgress.Text = Replace(sourceFile, UpdateFilesPath & "\BelroroFiles\", "")
+                Threading.Thread.Sleep(300)
+
+                If File.Exists(oldpath) = True Then
+                    File.Delete(oldpath)
+                End If
+                File.Copy(sourceFile, oldpath, True)
+            Catch exp As Exception
+                message = message + String.Format("File copy error File Name:{0}  Msg:{1}", Replace(sourceFile, UpdateFilesPath + "\BelroroFiles\", ""), exp.Message) + Environment.NewLine + Environment.NewLine
+                CounterError = CounterError + 1
+            Finally
+                ' Failed files are counted too, so the bar always reaches Maximum.
+                Counter = Counter + 1
+                FilesProgressBar.Value = Counter
+            End Try
+        Next
+        ' The success page requires both no copy failures and a True startup flag.
+        If CounterError = 0 And ResDate = True Then
+            CompletionWizardPage1.Text = My.Resources.SuccecfulAction
+            Errormemo.Visible = False
+            WizardControl1.SetNextPage()
+        Else
+            WizardControl1.SetNextPage()
+            CompletionWizardPage1.Text = My.Resources.UpdateOperationErr
+            Errormemo.Visible = True
+            Errormemo.Text = ErrDataStr & Environment.NewLine & message
+        End If
+
+    End Sub
+    Private Sub WizardCopyFile_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+        ' The copy runs on the UI thread, so pending paint messages are processed first to draw
+        ' the form.
+        Application.DoEvents()
+        System.Threading.Thread.Sleep(1000)
+        CopyFile()
+    End Sub
+    Public Sub FinishClik() Handles WizardControl1.FinishClick
+        Close()
+    End Sub
+    Public Sub CloseClik() Handles WizardControl1.CancelClick
+        Close()
+    End Sub
+End Class
