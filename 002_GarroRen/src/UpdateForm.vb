@@ -125,7 +125,7 @@ Public Class UpdateForm
     End Sub
 
     Private Sub CheckEnviorment()
-        Dim CommandLine As String = Environment.CommandLine
+        Dim CommandLine As String = Microsoft.VisualBasic.Command()
         If CommandLine.Contains("/") Then
             InitializeProgram(CommandLine)
             End

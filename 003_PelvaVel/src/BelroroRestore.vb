@@ -36,7 +36,7 @@ Public Class BelroroRestore
             MyMsg.MyErrorMsgBox(ex , ,, PublicFunctions.EmailErrMsg(ex, System.Reflection.MethodBase.GetcurrentMethod()))
         Finally
             Try
-                My.Computer.FileSystem.DeleteFile(tmpFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(tmpFile)
             Catch exp As Exception
 
             End Try

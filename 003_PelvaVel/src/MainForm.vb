@@ -54,9 +54,9 @@ Friend Class MainForm
 
 
     Private Sub CheckEnviorment()
-        Dim InputLine = Environment.CommandLine
-        ' Environment.CommandLine includes the program path as well as the switches, so a "/"
-        ' anywhere on the line, even inside that path, switches the tool to unattended mode.
+        Dim InputLine = Microsoft.VisualBasic.Command()
+        ' Command() holds the switches alone, without the program path, so any "/" in it
+        ' switches the tool to unattended mode.
         If InputLine.Contains("/") Then
             ' End follows straight after, so in unattended mode the form is never shown and Load
             ' never fires. InitializeDllVariables therefore does not run before any command-line

@@ -506,6 +506,7 @@ Public Module Executor
         m = Statement(text, "DBCC\s+SHRINKDATABASE\s*\(\s*NAME1")
         If m.Success Then
             Dim name = G(m, "n")
+            If name = "0" Then name = s.Db
             If Regex.IsMatch(name, "^\d+$") Then name = CStr(If(Catalog.Scalar("SELECT name FROM databases WHERE database_id = @p0", CLng(name)), name))
             Dim file = Catalog.DbPath(name)
             If file Is Nothing Then Throw New SqlErr(911, "Database '" & name & "' does not exist. Make sure that the name is entered correctly.")

@@ -238,6 +238,12 @@ Namespace My.Resources
             End Get
         End Property
         
+        Friend ReadOnly Property ScriptLogSaved() As String
+            Get
+                Return ResourceManager.GetString("ScriptLogSaved", resourceCulture)
+            End Get
+        End Property
+        
         Friend ReadOnly Property SelectWizardStepByStepErr() As String
             Get
                 Return ResourceManager.GetString("SelectWizardStepByStepErr", resourceCulture)

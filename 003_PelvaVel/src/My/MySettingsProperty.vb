@@ -1,0 +1,18 @@
+Option Strict On
+Option Explicit On
+
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>
+        Friend ReadOnly Property Settings() As Global.PelvaVel.My.MySettings
+            Get
+                Return Global.PelvaVel.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace

@@ -1,0 +1,24 @@
+''' <summary>
+''' The program's message boxes. A title left empty falls back to R_DefaultTitle.
+''' </summary>
+Public Module MyMsg
+    Public R_DefaultTitle As String = ""
+
+    Private Function TitleOrDefault(Title As String) As String
+        If Title = "" Then Return R_DefaultTitle
+        Return Title
+    End Function
+
+    ''' <summary>Shows the exception's message. MailText (the error report for support) is not shown.</summary>
+    Public Sub MyErrorMsgBox(ex As Exception, Optional Title As String = "", Optional Flag As Boolean = False, Optional MailText As String = "")
+        MsgBox(ex.Message, MsgBoxStyle.Critical, TitleOrDefault(Title))
+    End Sub
+
+    Public Sub MyErrorMsgBox(Msg As String, Optional Owner As Object = Nothing, Optional Title As String = "")
+        MsgBox(Msg, MsgBoxStyle.Critical, TitleOrDefault(Title))
+    End Sub
+
+    Public Function MyMsgBox(Prompt As String, Optional Style As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional Title As String = "", Optional Owner As Object = Nothing, Optional X As String = "") As MsgBoxResult
+        Return MsgBox(Prompt, Style, TitleOrDefault(Title))
+    End Function
+End Module
