@@ -628,7 +628,7 @@ Public Class UpdateForm
         ZipFile.ExtractToDirectory(UpdateFilesPath & "\BelroroFiles.zip", UpdateFilesPath & "\BelroroFiles")
         CreateLog()
         Dim IsSuccess As Boolean = IIf(err = 0, True, False)
-        Process.Start(Application.StartupPath & "\UpdateFiles.exe", IsSuccess.ToString & "$" & OperationUpdateLog)
+        Process.Start(IO.Path.Combine(Application.StartupPath, "UpdateFiles.exe"), IsSuccess.ToString & "$" & OperationUpdateLog)
         Me.Close()
     End Sub
     Public Sub CreateLog()

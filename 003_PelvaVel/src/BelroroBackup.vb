@@ -44,12 +44,12 @@ Public Class BelroroBackup
                 If DefaultConnection.IsSqlClient Then tmpFile = "\\" & DefaultConnection.ComputerName & "\belroro_temp\temp.bak"
                 ZipFile(tmpFile, FileName, CompressionMode.Compress)
             Else
-                IO.File.Move(tmpFile, FileName)
+                IO.File.Copy(tmpFile, FileName, True)
             End If
             ' A failed second copy only shows a message; the backup still returns True.
             If SndFileName <> "" Then
                 Try
-                    IO.File.Copy(FileName, SndFileName)
+                    IO.File.Copy(FileName, SndFileName, True)
                 Catch ex As Exception
                     MyMsg.MyErrorMsgBox(ex, My.Resources.ErrForCopySndFileBakup)
                 End Try
@@ -59,7 +59,6 @@ Public Class BelroroBackup
             MyMsg.MyErrorMsgBox(ex , ,, PublicFunctions.EmailErrMsg(ex, System.Reflection.MethodBase.GetcurrentMethod()))
         Finally
             Try
-                ' After a move the temp file is gone, so Kill throws and that error is ignored.
                 Kill(tmpFile)
             Catch exp As Exception
 

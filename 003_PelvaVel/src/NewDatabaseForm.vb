@@ -23,6 +23,9 @@ Public Class NewDatabaseForm
             Call MyErrorMsgBox(ex, "", False, EmailErrMsg(ex, System.Reflection.MethodInfo.GetCurrentMethod, ""))
             newForm.Close()
             Return False
+        Finally
+            ' Left undisposed, the owned dialog fails in Mono's finalizer at exit and the process hangs.
+            newForm.Dispose()
         End Try
     End Function
 

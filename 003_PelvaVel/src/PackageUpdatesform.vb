@@ -493,9 +493,8 @@ Public Class PackageUpdatesform
                 Dim n As New ArrayList
                 Dim Files() As String = Directory.GetFiles(Path, "*.p*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
-                    f = f.ToLower
                     Dim Extension As String = Path_IO.Path.GetExtension(f.ToLower).Replace(".p", "00")
-                    Dim NameWithoutExtension As String = Path_IO.Path.GetFileNameWithoutExtension(f)
+                    Dim NameWithoutExtension As String = Path_IO.Path.GetFileNameWithoutExtension(f).ToLower
                     If Val(Extension) > 0 Then
                         If Rep Then
                             If Not DeletedRefid.Contains(Extension) Then
@@ -656,11 +655,10 @@ Public Class PackageUpdatesform
                     Path = Path & "\"
                 End If
                 Dim n As New ArrayList
-                Dim Files() As String = Directory.GetFiles(Path, "*.F*", SearchOption.TopDirectoryOnly)
+                Dim Files() As String = Directory.GetFiles(Path, "*.F*", SearchOption.TopDirectoryOnly).Union(Directory.GetFiles(Path, "*.f*", SearchOption.TopDirectoryOnly)).ToArray
                 For Each f As String In Files
-                    f = f.ToLower
                     Dim Extension As String = Path_IO.Path.GetExtension(f.ToLower).Replace(".f", "00")
-                    Dim NameWithoutExtension As String = Path_IO.Path.GetFileNameWithoutExtension(f)
+                    Dim NameWithoutExtension As String = Path_IO.Path.GetFileNameWithoutExtension(f).ToLower
                     If Val(Extension) > 0 Then
                         If Rep Then
                             If Not DeletedRefid.Contains(Extension) Then

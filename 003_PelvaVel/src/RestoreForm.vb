@@ -60,6 +60,8 @@ Public Class RestoreForm
             MyMsg.MyMsgBox(My.Resources.FileNotSelected, MsgBoxStyle.Exclamation, "", Nothing, "")
             Return False
         End If
+        ' A full path, so that a relative one written with backslashes (a switch's value) is found under Mono too.
+        FileName = IO.Path.GetFullPath(FileName)
         If Not IO.File.Exists(FileName) Then
             MyMsg.MyMsgBox(My.Resources.FileNotFound, MsgBoxStyle.Exclamation, "", Nothing, "")
             Return False

@@ -96,10 +96,19 @@ Namespace DevExpress.XtraLayout
             End Try
         End Sub
 
+        Private _scale As New SizeF(1, 1)
+
+        ''' <summary>The form's auto-scaling (e.g. a 120 DPI design shown at 96 DPI) scales the items too.</summary>
+        Protected Overrides Sub ScaleControl(factor As SizeF, specified As BoundsSpecified)
+            MyBase.ScaleControl(factor, specified)
+            _scale = New SizeF(_scale.Width * factor.Width, _scale.Height * factor.Height)
+        End Sub
+
         ''' <summary>The area an item gives its content, in this control's coordinates.</summary>
         Friend Function ContentBounds(item As BaseLayoutItem) As Rectangle
-            Return New Rectangle(item.Location.X + GroupIndent + ItemPadding, item.Location.Y + GroupIndent + ItemPadding,
+            Dim r As New Rectangle(item.Location.X + GroupIndent + ItemPadding, item.Location.Y + GroupIndent + ItemPadding,
                                  Math.Max(item.Size.Width - 2 * ItemPadding, 0), Math.Max(item.Size.Height - 2 * ItemPadding, 0))
+            Return New Rectangle(CInt(r.X * _scale.Width), CInt(r.Y * _scale.Height), CInt(r.Width * _scale.Width), CInt(r.Height * _scale.Height))
         End Function
 
         Friend ReadOnly Property IsRightToLeft As Boolean

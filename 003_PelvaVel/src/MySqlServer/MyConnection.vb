@@ -81,13 +81,18 @@ Namespace MySqlServer
         End Property
 
         Public Function TestConectivity() As ConectionConectivityEnum
+            Dim Cnn As SqlConnection = Nothing
             Try
-                Using Cnn As New SqlConnection(ConnectionString)
-                    Cnn.Open()
-                End Using
+                Cnn = New SqlConnection(ConnectionString)
+                Cnn.Open()
                 Return ConectionConectivityEnum.Ok
             Catch ex As Exception
+                ' A failed open leaves its pool repeating that failure for seconds without trying;
+                ' a new pool makes the next test (after the login is made) really try.
+                If Cnn IsNot Nothing Then SqlConnection.ClearPool(Cnn)
                 Return ConectionConectivityEnum.Failed
+            Finally
+                If Cnn IsNot Nothing Then Cnn.Dispose()
             End Try
         End Function
 
