@@ -106,9 +106,9 @@ Public Class PackageUpdatesform
     End Function
 
     Private Sub FillTextAndImages(ByVal Path As String)
-        ' The file names below are joined straight onto Path, so it must end with a backslash.
-        If Not Path.EndsWith("\") Then
-            Path = Path & "\"
+        ' The file names below are joined straight onto Path, so it must end with a separator.
+        If Not Path.EndsWith(Path_IO.Path.DirectorySeparatorChar) Then
+            Path = Path & Path_IO.Path.DirectorySeparatorChar
         End If
         ' Each note box and preview is set only when its file exists.
         If System.IO.File.Exists(Path & "sql.txt") Then
@@ -128,7 +128,7 @@ Public Class PackageUpdatesform
             GridLayImg.Image = Image.FromFile(Path & "lay.bmp")
         End If
         ' The viewer is enabled as soon as any lay*.bmp exists, even when lay.bmp itself is
-        ' missing. The Tag holds the folder with its trailing backslash.
+        ' missing. The Tag holds the folder with its trailing separator.
         If Directory.GetFiles(Path, "lay*.bmp", SearchOption.TopDirectoryOnly).Length > 0 Then
             GridLayImg.Tag = Path
         End If
@@ -425,11 +425,9 @@ Public Class PackageUpdatesform
                 Dim n As New ArrayList
                 Dim Files() As String = Directory.GetFiles(Path, "*.p*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
-                    ' f is lower-cased, so the layout name stored and compared is the lower-case
-                    ' file name.
-                    f = f.ToLower
+                    ' The layout name stored and compared is the lower-case file name.
                     Dim Extension As String = Path_IO.Path.GetExtension(f.ToLower).Replace(".p", "00")
-                    Dim NameWithoutExtension As String = Path_IO.Path.GetFileNameWithoutExtension(f)
+                    Dim NameWithoutExtension As String = Path_IO.Path.GetFileNameWithoutExtension(f).ToLower
                     If Val(Extension) > 0 Then
                         If Rep Then
                             If Not DeletedRefid.Contains(Extension) Then
@@ -581,12 +579,11 @@ Public Class PackageUpdatesform
                     Path = Path & "\"
                 End If
                 Dim n As New ArrayList
-                ' Windows file matching ignores case, so "*.F*" also finds ".f3".
-                Dim Files() As String = Directory.GetFiles(Path, "*.F*", SearchOption.TopDirectoryOnly)
+                ' Lower case like FilterQty: Windows file matching ignores case, Mono's does not.
+                Dim Files() As String = Directory.GetFiles(Path, "*.f*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
-                    f = f.ToLower
                     Dim Extension As String = Path_IO.Path.GetExtension(f.ToLower).Replace(".f", "00")
-                    Dim NameWithoutExtension As String = Path_IO.Path.GetFileNameWithoutExtension(f)
+                    Dim NameWithoutExtension As String = Path_IO.Path.GetFileNameWithoutExtension(f).ToLower
                     If Val(Extension) > 0 Then
                         If Rep Then
                             If Not DeletedRefid.Contains(Extension) Then
@@ -655,7 +652,7 @@ Public Class PackageUpdatesform
                     Path = Path & "\"
                 End If
                 Dim n As New ArrayList
-                Dim Files() As String = Directory.GetFiles(Path, "*.F*", SearchOption.TopDirectoryOnly).Union(Directory.GetFiles(Path, "*.f*", SearchOption.TopDirectoryOnly)).ToArray
+                Dim Files() As String = Directory.GetFiles(Path, "*.f*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
                     Dim Extension As String = Path_IO.Path.GetExtension(f.ToLower).Replace(".f", "00")
                     Dim NameWithoutExtension As String = Path_IO.Path.GetFileNameWithoutExtension(f).ToLower
