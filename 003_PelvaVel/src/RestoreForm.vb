@@ -68,13 +68,13 @@ Public Class RestoreForm
         End If
         Dim Ziped As Boolean = FileName.EndsWith(My.Settings.BackupFileExtentionZiped, StringComparison.OrdinalIgnoreCase)
         Dim Done As Boolean
-        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+        Dim Wait As New MouseCursor(Nothing, Nothing)
         Try
             Restorer = New BelroroRestore(CurrentCnn)
             Done = Restorer.Restore(FileName, Ziped)
         Finally
             Restorer = Nothing
-            System.Windows.Forms.Cursor.Current = Cursors.Default
+            Wait.Release()
         End Try
         If Done Then
             ShowStatus(My.Resources.RestoreDoneSuccess)

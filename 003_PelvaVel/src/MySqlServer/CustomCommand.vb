@@ -30,11 +30,16 @@ Namespace MySqlServer
             Return If(Name.StartsWith("@"), Name, "@" & Name)
         End Function
 
-        Private Function Param(Name As String) As SqlParameter
+        Private Function Find(Name As String) As SqlParameter
             For Each P As SqlParameter In Cmd.Parameters
                 If String.Equals(P.ParameterName, ParamName(Name), StringComparison.OrdinalIgnoreCase) Then Return P
             Next
-            Return Cmd.Parameters.Add(New SqlParameter With {.ParameterName = ParamName(Name)})
+            Return Nothing
+        End Function
+
+        ''' <summary>The named parameter, added when the command has none yet.</summary>
+        Private Function Param(Name As String) As SqlParameter
+            Return If(Find(Name), Cmd.Parameters.Add(New SqlParameter With {.ParameterName = ParamName(Name)}))
         End Function
 
         Private Shared Sub SetValue(P As SqlParameter, Value As Object)
@@ -71,8 +76,8 @@ Namespace MySqlServer
 
         ''' <summary>The parameter's value after Execute; Nothing for NULL.</summary>
         Public Function Parameter(Name As String) As Object
-            Dim Value = Param(Name).Value
-            Return If(IsDBNull(Value), Nothing, Value)
+            Dim P = Find(Name)
+            Return If(P Is Nothing OrElse IsDBNull(P.Value), Nothing, P.Value)
         End Function
 
         Private Sub Open()
