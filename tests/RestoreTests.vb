@@ -97,7 +97,7 @@ Public Class RestoreTests
     End Sub
 
     <Fact>
-    Public Sub RestoreRefusesNoFileMissingFileAndUnreachableDatabase()
+    Public Sub RestoreRefusesNoFileMissingFileNonBackupAndUnreachableDatabase()
         Dim Cnn = TestDatabase.Create()
         BelroroSqlSetting.SaveAsDefaultCnnString(Cnn.CnnStringDisplay)
         Using Main As New MainForm
@@ -109,6 +109,12 @@ Public Class RestoreTests
             Assert.Equal({PelvaVel.My.Resources.FileNotSelected}, Dialogs.Messages)
             Dialogs.Run(Sub() Main.DoCommand("restore", Path.Combine(Folder, "missing.MBK.Bak")), Dialogs.Press("Yes"))
             Assert.Equal({PelvaVel.My.Resources.RestoreAsk, PelvaVel.My.Resources.FileNotFound}, Dialogs.Messages)
+            ' A file that is not a backup is refused by the server, and the database keeps its data.
+            MySetting.SqlSaveSetting("AfterBackup", "1")
+            File.WriteAllText(Path.Combine(Folder, "text.MBK.Bak"), "not a backup")
+            Dialogs.Run(Sub() Main.DoCommand("restore", Path.Combine(Folder, "text.MBK.Bak")), Dialogs.Press("Yes"))
+            Assert.Contains("RESTORE DATABASE is terminating abnormally.", Dialogs.Messages.Last)
+            Assert.True(Changed(Cnn))
             BelroroSqlSetting.SaveAsDefaultCnnString(New MyConnection(".", TestDatabase.Server, "missingdb", 5, False, False, False, 30, 0).CnnStringDisplay)
             Dialogs.Run(Sub() Main.DoCommand("restore", Path.Combine(Folder, "missing.MBK.Bak")))
             Assert.Equal({PelvaVel.My.Resources.CnnTestNotSuccess}, Dialogs.Messages)

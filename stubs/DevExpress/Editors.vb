@@ -216,6 +216,8 @@ Namespace DevExpress.XtraEditors
             ' MinValue = MaxValue = 0 means no limits.
             Minimum = Decimal.MinValue
             Maximum = Decimal.MaxValue
+            ' Mono's NumericUpDown draws no text when it inherits a right-to-left form's layout.
+            RightToLeft = RightToLeft.No
         End Sub
 
         Public ReadOnly Property Properties As RepositoryItemSpinEdit

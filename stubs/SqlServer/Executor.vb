@@ -62,6 +62,7 @@ Public Module Executor
     Public Sub Fail(s As Session, ex As Exception)
         Dim e = TryCast(ex, SqlErr)
         If e IsNot Nothing Then
+            If e.InnerException IsNot Nothing Then Fail(s, e.InnerException)
             s.Tds.ErrorToken(e.Number, e.State, e.Cls, e.Message)
         ElseIf TypeOf ex Is SqliteException Then
             s.Tds.ErrorToken(50000, 1, 16, ex.Message.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last().Trim())
@@ -485,6 +486,12 @@ Public Module Executor
             Dim name = G(m, "n"), source = FixPath(G(m, "p"))
             If s.TranCount > 0 Then Throw New SqlErr(3021, "Cannot perform a backup or restore operation within a transaction.")
             If Not IO.File.Exists(source) Then Throw New SqlErr(3201, "Cannot open backup device '" & G(m, "p") & "'. Operating system error 2(The system cannot find the file specified.).")
+            ' A backup that BACKUP makes is an SQLite database, which starts with this header.
+            Dim header(15) As Byte
+            Using f = IO.File.OpenRead(source) : f.Read(header, 0, 16) : End Using
+            If Encoding.ASCII.GetString(header) <> "SQLite format 3" & Chr(0) Then
+                Throw New SqlErr(3013, "RESTORE DATABASE is terminating abnormally.", inner:=New SqlErr(3241, "The media family on device '" & G(m, "p") & "' is incorrectly formed. SQL Server cannot process this media family."))
+            End If
             Dim file = Catalog.DbPath(name)
             If file IsNot Nothing AndAlso (String.Equals(s.Db, name, StringComparison.OrdinalIgnoreCase) OrElse Session.InUse(name, s)) Then
                 Throw New SqlErr(3101, "Exclusive access could not be obtained because the database is in use.")

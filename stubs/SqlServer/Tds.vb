@@ -27,8 +27,9 @@ End Class
 Public Class SqlErr
     Inherits Exception
     Public Number As Integer, State As Byte, Cls As Byte
-    Public Sub New(number As Integer, msg As String, Optional cls As Byte = 16, Optional state As Byte = 1)
-        MyBase.New(msg)
+    ''' <summary>An inner SqlErr is sent as an error of its own, ahead of this one.</summary>
+    Public Sub New(number As Integer, msg As String, Optional cls As Byte = 16, Optional state As Byte = 1, Optional inner As SqlErr = Nothing)
+        MyBase.New(msg, inner)
         Me.Number = number : Me.Cls = cls : Me.State = state
     End Sub
 End Class
