@@ -40,6 +40,7 @@ Public Class NewDatabaseTests
                 Dialogs.Run(Sub() TestDatabase.Click(Main.PictureBox1), Sub(Window) Window.BeginInvoke(Sub() Fill(Name, Backup)(Window)))
                 Assert.Equal({PelvaVel.My.Resources.MsgUploadSuccessforScripts, PelvaVel.My.Resources.SuccecfulAction}, Dialogs.Messages)
                 Assert.Equal(Name, Main.CurrentCNN.DatabaseName)
+                Assert.EndsWith("/" & Name, Main.CurrentBelroroDbLBL.Text)
                 Assert.Equal(Name, BelroroSqlSetting.GetDefaultConnection(False).DatabaseName)
                 ' The new database holds the backed-up data, changed by the transfer script.
                 Assert.Equal(8L, CLng(Main.CurrentCNN.ExecuteScalar("select v from carried")))
@@ -54,10 +55,18 @@ Public Class NewDatabaseTests
     End Sub
 
     <Fact>
-    Public Sub MissingBackupFileOrEmptyNameKeepsTheDialogOpen()
+    Public Sub MissingBackupFileEmptyNameOrTakenNameKeepsTheDialogOpen()
         Dim Cnn = TestDatabase.Create()
-        Dim Backup = Path.Combine(Application.StartupPath, "testdata", Cnn.DatabaseName & ".MBK.Bak")
+        Dim DataDir = Path.GetDirectoryName(Cnn.PhyisicalName)
+        Dim Backup = Path.Combine(DataDir, Cnn.DatabaseName & ".MBK.Bak")
         File.WriteAllText(Backup, "")
+        ' The templates are there and the name's data file already exists.
+        Dim Made As New List(Of String) From {Backup, Path.Combine(DataDir, "mehrdata_taken.mdf")}
+        File.WriteAllText(Made(1), "")
+        For Each Template In {"emptydata.mdf", "emptydata_log.ldf"}
+            File.Copy(Path.Combine(Application.StartupPath, "data", Template), Path.Combine(DataDir, Template))
+            Made.Add(Path.Combine(DataDir, Template))
+        Next
         Dim StillOpen As New List(Of Boolean)
         Dim Check = Sub(Window As Form) StillOpen.Add(Window.Visible AndAlso Window.DialogResult = DialogResult.None)
         Try
@@ -65,19 +74,24 @@ Public Class NewDatabaseTests
                 Main.Show()
                 Main.CurrentCNN = Cnn
                 Dialogs.Run(Sub() TestDatabase.Click(Main.PictureBox1),
-                            Sub(Window)
-                                Fill("x", Backup & ".missing")(Window)
-                                Check(Window)
-                                Fill("  ", Backup)(Window)
-                                Check(Window)
-                                Window.Close()
-                            End Sub)
-                Assert.Equal({True, True}, StillOpen)
-                Assert.Empty(Dialogs.Messages)
+                            Sub(Window) Window.BeginInvoke(
+                                Sub()
+                                    Fill("x", Backup & ".missing")(Window)
+                                    Check(Window)
+                                    Fill("  ", Backup)(Window)
+                                    Check(Window)
+                                    Fill("taken", Backup)(Window)
+                                    Check(Window)
+                                    Window.Close()
+                                End Sub))
+                Assert.Equal({True, True, True}, StillOpen)
+                ' The taken name gives its one message, and no second box for the exception that
+                ' carries control back.
+                Assert.Equal({PelvaVel.My.Resources.EXCFileWithThisDatabaseNameExist}, Dialogs.Messages)
                 Assert.Equal(Cnn.DatabaseName, Main.CurrentCNN.DatabaseName)
             End Using
         Finally
-            File.Delete(Backup)
+            Made.ForEach(AddressOf File.Delete)
         End Try
     End Sub
 End Class

@@ -379,7 +379,7 @@ Friend Class MainForm
     End Sub
 
     Private Sub PictureBox1_Click_1(sender As Object, e As EventArgs) Handles PictureBox1.Click
-        If NewDatabaseForm.CustomShow(CurrentCNN, Me) Then CurrentCNN = BelroroSqlSetting.GetDefaultConnection(False)
+        If NewDatabaseForm.CustomShow(CurrentCNN, Me) Then SetDefaultConnection()
     End Sub
 
     Private Sub DatabaseSelectionWizardBTN_Click(sender As Object, e As EventArgs) Handles DatabaseSelectionWizardBTN.Click

@@ -9,8 +9,13 @@ Public Module MyMsg
         Return Title
     End Function
 
-    ''' <summary>Shows the exception's message. MailText (the error report for support) is not shown.</summary>
+    ''' <summary>
+    ''' Shows the exception's message. MailText (the error report for support) is not shown.
+    ''' NullException and UserCanceledException only carry control back after a reported failure
+    ''' or a cancel, so they show nothing.
+    ''' </summary>
     Public Sub MyErrorMsgBox(ex As Exception, Optional Title As String = "", Optional Flag As Boolean = False, Optional MailText As String = "")
+        If TypeOf ex Is MyObjects.NullException OrElse TypeOf ex Is MyObjects.UserCanceledException Then Exit Sub
         MsgBox(ex.Message, MsgBoxStyle.Critical, TitleOrDefault(Title))
     End Sub
 
