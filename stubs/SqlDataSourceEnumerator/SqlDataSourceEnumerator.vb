@@ -36,7 +36,7 @@ Public NotInheritable Class SqlDataSourceEnumerator
                 ' SVR_RESP: 0x05, the data's length (2 bytes), then a record per instance of
                 ' "key;value;" pairs, each record ending in ";;".
                 If Answer.Length < 3 OrElse Answer(0) <> 5 Then Continue Do
-                Dim Data = Text.Encoding.ASCII.GetString(Answer, 3, Math.Min(Answer.Length - 3, Answer(1) Or Answer(2) << 8))
+                Dim Data = Text.Encoding.ASCII.GetString(Answer, 3, Math.Min(Answer.Length - 3, Answer(1) Or CInt(Answer(2)) << 8))
                 For Each Record In Data.Split({";;"}, StringSplitOptions.RemoveEmptyEntries)
                     Dim Parts = Record.Split(";"c)
                     Dim Values As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
