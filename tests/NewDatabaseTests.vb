@@ -13,6 +13,16 @@ Public Class NewDatabaseTests
                End Sub
     End Function
 
+    ''' <summary>Copies the empty templates, which the dialog attaches, into DataDir; returns the copies.</summary>
+    Private Shared Function CopyTemplates(DataDir As String) As List(Of String)
+        Dim Copies As New List(Of String)
+        For Each Template In {"emptydata.mdf", "emptydata_log.ldf"}
+            Copies.Add(Path.Combine(DataDir, Template))
+            File.Copy(Path.Combine(Application.StartupPath, "data", Template), Copies.Last)
+        Next
+        Return Copies
+    End Function
+
     <Fact>
     Public Sub NewDatabaseIsRestoredFromTheBackupRunsTheScriptsAndBecomesTheDefault()
         Dim Cnn = TestDatabase.Create()
@@ -21,10 +31,7 @@ Public Class NewDatabaseTests
         Dim Backup = Path.Combine(DataDir, Cnn.DatabaseName & ".MBK.Bak")
         Cnn.ExecuteScalar("BACKUP DATABASE [" & Cnn.DatabaseName & "] TO DISK = N'" & Backup & "'")
         Dim Made As New List(Of String) From {Backup}
-        For Each Template In {"emptydata.mdf", "emptydata_log.ldf"}
-            File.Copy(Path.Combine(Application.StartupPath, "data", Template), Path.Combine(DataDir, Template))
-            Made.Add(Path.Combine(DataDir, Template))
-        Next
+        Made.AddRange(CopyTemplates(DataDir))
         Dim Scripts = Path.Combine(DataDir, "DataTransfer")
         Directory.CreateDirectory(Scripts)
         File.WriteAllText(Path.Combine(Scripts, "01.sql"), "update carried set v = v + 1")
@@ -63,10 +70,7 @@ Public Class NewDatabaseTests
         ' The templates are there and the name's data file already exists.
         Dim Made As New List(Of String) From {Backup, Path.Combine(DataDir, "mehrdata_taken.mdf")}
         File.WriteAllText(Made(1), "")
-        For Each Template In {"emptydata.mdf", "emptydata_log.ldf"}
-            File.Copy(Path.Combine(Application.StartupPath, "data", Template), Path.Combine(DataDir, Template))
-            Made.Add(Path.Combine(DataDir, Template))
-        Next
+        Made.AddRange(CopyTemplates(DataDir))
         Dim StillOpen As New List(Of Boolean)
         Dim Check = Sub(Window As Form) StillOpen.Add(Window.Visible AndAlso Window.DialogResult = DialogResult.None)
         Try
