@@ -13,7 +13,7 @@ Public Class UpdateFilesTests
         GetType(WizardCopyFile).GetField("ErrDataStr", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wizard, Log)
         Wizard.Show()
         Dim Until = Now.AddSeconds(30)
-        While Wizard.FilesProgressBar.Value < Wizard.FilesProgressBar.Maximum Or Wizard.FilesProgressBar.Maximum = 0
+        While Not Wizard.CompletionWizardPage1.Visible
             Application.DoEvents()
             If Now > Until Then Exit While
         End While
@@ -55,6 +55,32 @@ Public Class UpdateFilesTests
             Wizard.Close()
             File.Delete(Path.Combine(ProgramDir, "updated-three.txt"))
             Directory.Delete(Path.Combine(ProgramDir, "Update_Files"), True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnreadableUpdateFileKeepsTheInstalledOneAndAMissingFolderShowsTheErrorPage()
+        Directory.CreateDirectory(SourceDir)
+        File.WriteAllText(Path.Combine(SourceDir, "updated-four.txt"), "new 4")
+        File.WriteAllText(Path.Combine(ProgramDir, "updated-four.txt"), "old 4")
+        Try
+            ' Another program holds the update file, so it can't be read.
+            Using Held As New FileStream(Path.Combine(SourceDir, "updated-four.txt"), FileMode.Open, FileAccess.Read, FileShare.None)
+                Using Wizard = RunWizard(True, "")
+                    Assert.True(Wizard.Errormemo.Visible)
+                    Assert.Contains("updated-four.txt", Wizard.Errormemo.Text)
+                End Using
+            End Using
+            Assert.Equal("old 4", File.ReadAllText(Path.Combine(ProgramDir, "updated-four.txt")))
+
+            Directory.Delete(Path.Combine(ProgramDir, "Update_Files"), True)
+            Using Wizard = RunWizard(True, "")
+                Assert.Equal(UpdateFiles.My.Resources.UpdateOperationErr, Wizard.CompletionWizardPage1.Text)
+                Assert.Contains("BelroroFiles", Wizard.Errormemo.Text)
+            End Using
+        Finally
+            File.Delete(Path.Combine(ProgramDir, "updated-four.txt"))
+            If Directory.Exists(Path.Combine(ProgramDir, "Update_Files")) Then Directory.Delete(Path.Combine(ProgramDir, "Update_Files"), True)
         End Try
     End Sub
 End Class

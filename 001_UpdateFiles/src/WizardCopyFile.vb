@@ -21,10 +21,17 @@ Public Class WizardCopyFile
         End Try
     End Sub
     Public Sub CopyFile()
-        Dim FilterToCopy() As String = IO.Directory.GetFiles(UpdateFilesPath + "\BelroroFiles")
+        Dim FilterToCopy() As String = {}
         Dim message As String = ""
         Dim Counter As Integer
         Dim CounterError As Integer
+        ' A missing update folder is an error of the update, shown on the error page below.
+        Try
+            FilterToCopy = IO.Directory.GetFiles(UpdateFilesPath + "\BelroroFiles")
+        Catch exp As Exception
+            message = exp.Message + Environment.NewLine + Environment.NewLine
+            CounterError = CounterError + 1
+        End Try
         FilesProgressBar.Maximum = FilterToCopy.Count
         FilesProgressBar.Minimum = 0
         For Each sourceFile As String In FilterToCopy
@@ -33,12 +40,18 @@ Public Class WizardCopyFile
             Dim oldpath = Replace(sourceFile, UpdateFilesPath + "\BelroroFiles", Application.StartupPath)
             Try
                 lblFileProgress.Text = Replace(sourceFile, UpdateFilesPath & "\BelroroFiles\", "")
+                ' Paints the file name and the bar, and lets the window answer, between files.
+                Application.DoEvents()
                 Threading.Thread.Sleep(300)
 
-                If File.Exists(oldpath) = True Then
-                    File.Delete(oldpath)
-                End If
-                File.Copy(sourceFile, oldpath, True)
+                ' The update file is opened first, so one that can't be read leaves the installed
+                ' file in place.
+                Using Source As FileStream = File.OpenRead(sourceFile)
+                    If File.Exists(oldpath) = True Then
+                        File.Delete(oldpath)
+                    End If
+                    File.Copy(sourceFile, oldpath, True)
+                End Using
             Catch exp As Exception
                 message = message + String.Format("File copy error File Name:{0}  Msg:{1}", Replace(sourceFile, UpdateFilesPath + "\BelroroFiles\", ""), exp.Message) + Environment.NewLine + Environment.NewLine
                 CounterError = CounterError + 1

@@ -12,6 +12,7 @@ Public Class SqlUpdateLog
         CPCL.GridControl1.DataSource = datasource
         CPCL.TopMost = True
         CPCL.ShowDialog()
+        CPCL.Dispose()
     End Sub
 
     Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
