@@ -84,6 +84,14 @@ Public Class GarroRenTests
                 Dialogs.Run(Sub() TestDatabase.Click(Wizard.btnCreateBackup))
                 Assert.Equal({GarroRen.My.Resources.PathNotFound}, Dialogs.Messages)
                 Assert.False(Wizard.wpCreateBackUp.AllowNext)
+
+                ' A name in a folder that isn't there: Backup tells its error and the wait form goes.
+                Wizard.PathBox.Text = Path.Combine(ProgramDir, "Backup")
+                Wizard.FilenameBox.Text = "nosuchfolder\daily"
+                Dialogs.Run(Sub() TestDatabase.Click(Wizard.btnCreateBackup))
+                Assert.Equal(1, Dialogs.Messages.Count)
+                Assert.Empty(Application.OpenForms.OfType(Of WaitForm1))
+                Assert.False(Wizard.wpCreateBackUp.AllowNext)
             Finally
                 Directory.Delete(Path.Combine(ProgramDir, "Backup"), True)
             End Try
@@ -92,20 +100,20 @@ Public Class GarroRenTests
 
     ' An update package as UpdateOperation reads it: UpdateList.txt names version folders of scripts,
     ' layouts (.12), print layouts (.p5) and filters (.f7); BelroroFiles.zip holds the new program files.
-    Private Function MakePackage(Script As String) As Byte()
+    Private Function MakePackage(Script As String, Optional Current As String = "1.0.0", Optional Newer As String = "1.0.1", Optional WithFiles As Boolean = True) As Byte()
         Dim Work = Path.Combine(Path.GetTempPath, "garroren-" & Guid.NewGuid.ToString("N"))
         Dim Package = Path.Combine(Work, "package")
-        Directory.CreateDirectory(Path.Combine(Package, "1.0.0"))
-        Directory.CreateDirectory(Path.Combine(Package, "1.0.1"))
+        Directory.CreateDirectory(Path.Combine(Package, Current))
+        Directory.CreateDirectory(Path.Combine(Package, Newer))
         Directory.CreateDirectory(Path.Combine(Work, "files"))
-        File.WriteAllLines(Path.Combine(Package, "UpdateList.txt"), {"1.0.0", "1.0.1"})
-        File.WriteAllText(Path.Combine(Package, "1.0.0", "001.sql"), "not sql: the database already has 1.0.0")
-        File.WriteAllText(Path.Combine(Package, "1.0.1", "001.sql"), Script)
-        File.WriteAllText(Path.Combine(Package, "1.0.1", "Customers.12"), "<grid/>")
-        File.WriteAllText(Path.Combine(Package, "1.0.1", "Invoice.p5"), "<print/>")
-        File.WriteAllText(Path.Combine(Package, "1.0.1", "Recent.f7"), "Name" & vbCrLf & "Name" & vbCrLf & "[Name] LIKE 'A%'")
+        File.WriteAllLines(Path.Combine(Package, "UpdateList.txt"), {Current, Newer})
+        File.WriteAllText(Path.Combine(Package, Current, "001.sql"), "not sql: the database already has " & Current)
+        File.WriteAllText(Path.Combine(Package, Newer, "001.sql"), Script)
+        File.WriteAllText(Path.Combine(Package, Newer, "Customers.12"), "<grid/>")
+        File.WriteAllText(Path.Combine(Package, Newer, "Invoice.p5"), "<print/>")
+        File.WriteAllText(Path.Combine(Package, Newer, "Recent.f7"), "Name" & vbCrLf & "Name" & vbCrLf & "[Name] LIKE 'A%'")
         File.WriteAllText(Path.Combine(Work, "files", "garroren-new.txt"), "new")
-        ZipFile.CreateFromDirectory(Path.Combine(Work, "files"), Path.Combine(Package, "BelroroFiles.zip"))
+        If WithFiles Then ZipFile.CreateFromDirectory(Path.Combine(Work, "files"), Path.Combine(Package, "BelroroFiles.zip"))
         ZipFile.CreateFromDirectory(Package, Path.Combine(Work, "Update.zip"))
         MakePackage = File.ReadAllBytes(Path.Combine(Work, "Update.zip"))
         Directory.Delete(Work, True)
@@ -147,7 +155,8 @@ Public Class GarroRenTests
 
     <Fact>
     Public Sub DownloadedPackageUpdatesTheDatabaseAndHandsOverToUpdateFiles()
-        Dim Package = MakePackage("UPDATE DatabaseSettings SET KeyValue = '1.0.1' WHERE KeyName = 'DatabaseVersion'")
+        ' 1.0.10 is newer than the database's 1.0.9, though it sorts before it as text.
+        Dim Package = MakePackage("UPDATE DatabaseSettings SET KeyValue = '1.0.10' WHERE KeyName = 'DatabaseVersion'", "1.0.9", "1.0.10")
         Dim Probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         Probe.Start()
         Dim Link = "http://127.0.0.1:" & CType(Probe.LocalEndpoint, Net.IPEndPoint).Port & "/"
@@ -157,14 +166,17 @@ Public Class GarroRenTests
             Server.Start()
             Threading.Tasks.Task.Run(
                 Sub()
+                    ' Sent in chunks, so the download's size is not known before it ends.
                     Dim Answer = Server.GetContext().Response
-                    Answer.ContentLength64 = Package.Length
+                    Answer.SendChunked = True
                     Answer.OutputStream.Write(Package, 0, Package.Length)
                     Answer.Close()
                 End Sub)
             Try
                 ' The link comes from the licence service, which only answers past the check.
                 GetType(UpdateForm).GetField("UpdateFileLink", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Wizard, Link & "Update.zip")
+                Scalar("UPDATE DatabaseSettings SET KeyValue = '1.0.9' WHERE KeyName = 'DatabaseVersion'")
+                Wizard.CheckDataBaseVer()
                 Wizard.WizardControl1.SetNextPage()
                 Wizard.WizardControl1.SetNextPage()
                 Dim Until = Now.AddSeconds(60)
@@ -172,13 +184,13 @@ Public Class GarroRenTests
                     Application.DoEvents()
                 End While
                 Dim Started = StopUpdateFiles()
-                Assert.Contains("True$Update To Version 1.0.1", Started)
+                Assert.Contains("True$Update To Version 1.0.10", Started)
                 Assert.True(Wizard.IsDisposed)
-                Assert.Equal("1.0.1", Scalar("select KeyValue from DatabaseSettings where KeyName = 'DatabaseVersion'"))
+                Assert.Equal("1.0.10", Scalar("select KeyValue from DatabaseSettings where KeyName = 'DatabaseVersion'"))
                 Assert.Equal(1, CInt(Scalar("select count(*) from GridLayouts where FKID = 12 and LayoutName = 'Customers'")))
                 Assert.Equal(1, CInt(Scalar("select count(*) from PrintLayouts where FKID = 5 and LayoutName = 'invoice'")))
                 Assert.Equal(1, CInt(Scalar("select count(*) from GridLayoutFilters where LayoutId = 7 and DisplayText = 'recent'")))
-                Assert.StartsWith("Date:", File.ReadAllText(Path.Combine(ProgramDir, "Update_Log", "1.0.1.txt")))
+                Assert.StartsWith("Date:", File.ReadAllText(Path.Combine(ProgramDir, "Update_Log", "1.0.10.txt")))
                 Assert.Equal("new", File.ReadAllText(Path.Combine(ProgramDir, "garroren-new.txt")))
             Finally
                 CleanUpdate()
@@ -187,7 +199,7 @@ Public Class GarroRenTests
     End Sub
 
     <Fact>
-    Public Sub FailingScriptEndsOnTheErrorPageWithItsLog()
+    Public Sub FailingScriptOrProgramFilesEndOnTheErrorPageWithTheirLog()
         Using Wizard = OpenWizard()
             File.WriteAllBytes(Path.Combine(ProgramDir, "Update.zip"), MakePackage("SELECT * FROM NoSuchTable"))
             Try
@@ -201,6 +213,44 @@ Public Class GarroRenTests
                 CleanUpdate()
             End Try
         End Using
+        ' The scripts run, but the package has no program files to hand over.
+        Using Wizard = OpenWizard()
+            File.WriteAllBytes(Path.Combine(ProgramDir, "Update.zip"), MakePackage("SELECT 1", WithFiles:=False))
+            Try
+                Wizard.UpdateOperation()
+                Assert.Equal(GarroRen.My.Resources.UpdateOperationErr, Wizard.CompletionWizardPage1.Text)
+                Assert.Contains("BelroroFiles.zip", Wizard.Errormemo.Text)
+            Finally
+                CleanUpdate()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PackageNewSwitchOnADefaultInstanceRunsTheScriptsOnceAndAddsOnlyNewFilters()
+        Dim Cnn = TestDatabase.Create()
+        CustomCommand.R_DefaultConnection = Cnn
+        PackageUpdatesform.GridLayout.CreateFilter(5, "old", {"Name"}, {"[Name] = 'x'"})
+        Directory.SetCurrentDirectory(ProgramDir)
+        Dim Package = Path.Combine(ProgramDir, "garroren-pkg")
+        Directory.CreateDirectory(Package)
+        File.WriteAllText(Path.Combine(Package, "001.sql"), "INSERT INTO DatabaseSettings (KeyName, UserId, KeyValue) VALUES ('packagenew', 0, 'x')")
+        File.WriteAllText(Path.Combine(Package, "recent.f5"), "Name" & vbCrLf & "Name" & vbCrLf & "[Name] LIKE 'A%'")
+        Dim Settings = MySetting.GetAllLocalSettingLines()
+        Try
+            Using Wizard As New UpdateForm
+                ' "." alone is this computer's default instance, where the stand-in listens too.
+                Dialogs.Run(Sub() GetType(UpdateForm).GetMethod("InitializeProgram", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+                                Wizard, {"/sqlserver=. /catalogname=" & Cnn.DatabaseName & " /packagenew=.\garroren-pkg"}))
+                Assert.Equal("", BelroroSqlSetting.GetDefaultConnection(False).ServerName)
+                Assert.Equal({PelvaVel.My.Resources.MsgUploadSuccessforScripts, String.Format(PelvaVel.My.Resources.UpdateGridFilterssComplete, 1)}, Dialogs.Messages)
+                Assert.Equal(1, CInt(Scalar("select count(*) from DatabaseSettings where KeyName = 'packagenew'")))
+                Assert.Equal(2, CInt(Scalar("select count(*) from GridLayoutFilters where LayoutId = 5")))
+            End Using
+        Finally
+            MySetting.SaveAllLocalSettingLines(Settings)
+            Directory.Delete(Package, True)
+        End Try
     End Sub
 
     <Fact>

@@ -249,7 +249,7 @@ Public Class UpdateForm
 
                     End If
                 Catch ex As Exception
-
+                    MyMsg.MyErrorMsgBox(ex, "", False, EmailErrMsg(ex, System.Reflection.MethodBase.GetCurrentMethod, ""))
                 End Try
             Case "uploadfiles"
                 CurrentCNN.SuspendUser = True
@@ -280,7 +280,7 @@ Public Class UpdateForm
 
                     End If
                 Catch ex As Exception
-
+                    MyMsg.MyErrorMsgBox(ex, "", False, EmailErrMsg(ex, System.Reflection.MethodBase.GetCurrentMethod, ""))
                 End Try
 
             Case "packagenew"
@@ -288,16 +288,15 @@ Public Class UpdateForm
                 Try
                     If Param IsNot Nothing Then
                         Dim Up As New SQLDataBaseUpdate(CurrentCNN, Param)
-                        Up.Update()
                         If Up.Update Then
                             PackageUpdatesform.GridLayout.UpdateGridLays(Param, CurrentCNN, False, True, False)
                             PackageUpdatesform.GridLayout.UpdatePrintLays(Param, CurrentCNN, False, True, False)
-                            PackageUpdatesform.GridLayout.UpdateFilters(Param, CurrentCNN, False, True, True)
+                            PackageUpdatesform.GridLayout.UpdateFilters(Param, CurrentCNN, False, True, False)
                         End If
 
                     End If
                 Catch ex As Exception
-
+                    MyMsg.MyErrorMsgBox(ex, "", False, EmailErrMsg(ex, System.Reflection.MethodBase.GetCurrentMethod, ""))
                 End Try
         End Select
 
@@ -342,10 +341,11 @@ Public Class UpdateForm
 
         Try
             If DataPath IsNot Nothing And DatabaseName IsNot Nothing And ServerName IsNot Nothing Then
-                AttachDataBastToBelroro(ServerName.Split("\")(1), DatabaseName, DataPath)
+                ' A server without a backslash is the computer's default instance, whose name is "".
+                AttachDataBastToBelroro((ServerName & "\").Split("\")(1), DatabaseName, DataPath)
             End If
             If ServerName IsNot Nothing And DatabaseName IsNot Nothing Then
-                Dim Cnn As New MyConnection(ServerName.Split("\")(0), ServerName.Split("\")(1), DatabaseName, 30, False, False, False, 30, 0)
+                Dim Cnn As New MyConnection(ServerName.Split("\")(0), (ServerName & "\").Split("\")(1), DatabaseName, 30, False, False, False, 30, 0)
                 SaveAsDefaultCnnString(Cnn.CnnStringDisplay())
             End If
 
@@ -474,6 +474,9 @@ Public Class UpdateForm
                 XtraMessageBox.Show(My.Resources.BackupDoneSuccess)
                 IsTakedBackUp = True
                 wpCreateBackUp.AllowNext = IsTakedBackUp
+            Else
+                ' Backup has shown its error; the wait form goes.
+                OperationEnded()
             End If
 
         Catch ex As Exception
@@ -504,6 +507,7 @@ Public Class UpdateForm
         wb.CachePolicy = New Net.Cache.RequestCachePolicy(Net.Cache.RequestCacheLevel.NoCacheNoStore)
 
         AddHandler wb.DownloadProgressChanged, AddressOf ProgChanged
+        AddHandler wb.DownloadFileCompleted, AddressOf DownloadCompleted
         wb.DownloadFileAsync(New Uri(UpdateFileLink), Application.StartupPath & "\Update.zip")
     End Sub
 
@@ -522,8 +526,14 @@ Public Class UpdateForm
         Label1.Text = String.Format("{0} MB's/ {1} MB's",
                                     Decimal.Divide(Decimal.Divide(e.BytesReceived, 1024), 1024).ToString("0.00"),
                                     Decimal.Divide(Decimal.Divide(e.TotalBytesToReceive, 1024), 1024).ToString("0.00"))
+    End Sub
 
-        If e.ProgressPercentage = 100 And e.TotalBytesToReceive = e.BytesReceived And Not IsExtractUpdateFile Then
+    ' The update starts once the download has completed and closed the file, whether or not its
+    ' size was known; a failed download is told and Next stays off.
+    Private Sub DownloadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+        If e.Error IsNot Nothing Then
+            XtraMessageBox.Show(e.Error.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf Not IsExtractUpdateFile Then
             UpdateOperation()
         End If
     End Sub
@@ -541,8 +551,10 @@ Public Class UpdateForm
         IsExtractUpdateFile = True
         UpdateList = IO.File.ReadAllLines(UpdateFilesPath & "\UpdateList.txt")
         Dim CanUpdateList As New List(Of String)
+        Dim ItemVersion As System.Version = Nothing, DbVersion As System.Version = Nothing
         For Each Item As String In UpdateList
-            If Item > DataBaseVersion Then
+            ' Versions are compared part by part as numbers, so 1.0.10 is newer than 1.0.9.
+            If System.Version.TryParse(Item, ItemVersion) AndAlso System.Version.TryParse(DataBaseVersion, DbVersion) AndAlso ItemVersion > DbVersion Then
                 CanUpdateList.Add(Item)
             End If
         Next
@@ -567,7 +579,8 @@ Public Class UpdateForm
         Try
             CopyFile()
         Catch ex As Exception
-
+            err += 1
+            OperationUpdateLog += String.Format("Error in program files Error Msg:{0}", ex.Message) + Environment.NewLine
         Finally
             If err = 0 Then
                 CompletionWizardPage1.Text = My.Resources.SuccecfulAction
@@ -601,7 +614,7 @@ Public Class UpdateForm
         If Lines.Count > 0 Then
             For Each obj In Lines
                 Dim rs As ScriptResault = obj
-                OperationUpdateLog += String.Format(String.Format("Ver:{0}   File:{1}   Msg:{2}   date:{3}", Version, rs.ScriptName, rs.Resault, DateTime.Now)) + Environment.NewLine + Environment.NewLine
+                OperationUpdateLog += String.Format("Ver:{0}   File:{1}   Msg:{2}   date:{3}", Version, rs.ScriptName, rs.Resault, DateTime.Now) + Environment.NewLine + Environment.NewLine
                 Try
 
                     My.Computer.FileSystem.WriteAllText(FileName, String.Format("Ver:{0}   File:{1}   Msg:{2}   ", Version, rs.ScriptName, rs.Resault) + Environment.NewLine + Environment.NewLine, True)
