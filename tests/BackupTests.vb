@@ -60,13 +60,16 @@ Public Class BackupTests
     End Sub
 
     <Fact>
-    Public Sub MissingFolderGivesPathNotFound()
+    Public Sub MissingFolderOrNameIsRefused()
         Dim Cnn = TestDatabase.Create()
         BackUp(Cnn, Path.Combine(Folder1, "missing"), "", False)
         Assert.Equal({PelvaVel.My.Resources.PathNotFound}, Dialogs.Messages)
         BackUp(Cnn, Folder1, Path.Combine(Folder2, "missing"), False)
         Assert.Equal({PelvaVel.My.Resources.PathNotFound}, Dialogs.Messages)
+        BackUp(Cnn, Folder1, Folder2, False, "")
+        Assert.Equal({PelvaVel.My.Resources.FileNotSelected}, Dialogs.Messages)
         Assert.Empty(Directory.GetFiles(Folder1))
+        Assert.Empty(Directory.GetFiles(Folder2))
     End Sub
 
     <Fact>

@@ -22,6 +22,12 @@ Public Class DatabaseWizardTests
 
     <Fact>
     Public Sub WizardListsThisComputersProductDatabasesAndMakesThePickedOneTheDefault()
+        ' A database the server can't open, listed before the product database, is passed over.
+        Dim Broken = "broken" & (Now.Ticks \ 10000 Mod 1000000)
+        Dim BrokenMdf = Path.Combine(Application.StartupPath, "testdata", Broken & ".mdf")
+        Directory.CreateDirectory(Path.GetDirectoryName(BrokenMdf))
+        File.WriteAllText(BrokenMdf, "not a database")
+        BelroroSqlSetting.AttachDB(TestDatabase.Server, Broken, BrokenMdf)
         Dim Product = TestDatabase.Create()
         Dim Plain = "plain" & Product.DatabaseName
         Dim Mdf = Path.Combine(Application.StartupPath, "testdata", Plain & ".mdf")
@@ -44,6 +50,8 @@ Public Class DatabaseWizardTests
             MySetting.SaveAllLocalSettingLines(Settings)
             BelroroSqlSetting.DetachDB(TestDatabase.Server, Plain)
             File.Delete(Mdf)
+            BelroroSqlSetting.DetachDB(TestDatabase.Server, Broken)
+            File.Delete(BrokenMdf)
         End Try
     End Sub
 

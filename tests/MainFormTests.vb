@@ -27,5 +27,12 @@ Public Class MainFormTests
             Dialogs.Run(Sub() TestDatabase.Click(Main.TestPic))
             Assert.Equal({PelvaVel.My.Resources.NoValidCnnSelectCnnStr}, Dialogs.Messages)
         End Using
+        ' The error report for support names the main window's connection, without its password.
+        Using Main = PelvaVel.My.MyProject.Forms.MainForm
+            Main.CurrentCNN = Cnn
+            Dim Report = PublicFunctions.EmailErrMsg(New Exception("test"), Reflection.MethodBase.GetCurrentMethod)
+            Assert.Contains(Cnn.DatabaseName, Report)
+            Assert.DoesNotContain("password", Report.ToLower)
+        End Using
     End Sub
 End Class

@@ -23,6 +23,8 @@ Public Class PackageTests
         File.WriteAllText(Path.Combine(Folder, "orders.12"), "<grid/>")
         File.WriteAllText(Path.Combine(Folder, "invoice.p7"), "<print/>")
         File.WriteAllText(Path.Combine(Folder, "big.f5"), "/*Big orders/*" & vbCrLf & "Amount" & vbCrLf & "Amount" & vbCrLf & "[Amount] > 100" & vbCrLf)
+        ' A filter with no header line takes its file's name as its title.
+        File.WriteAllText(Path.Combine(Folder, "recent.f5"), "Name" & vbCrLf & "Name" & vbCrLf & "[Name] LIKE 'A%'" & vbCrLf)
         For Each Name In {"lay.bmp", "lay1.bmp", "lay2.bmp"}
             Using Picture As New Drawing.Bitmap(4, 4)
                 Picture.Save(Path.Combine(Folder, Name), Drawing.Imaging.ImageFormat.Bmp)
@@ -58,7 +60,7 @@ Public Class PackageTests
         If Failure IsNot Nothing Then Throw New Exception("in the dialog", Failure)
     End Sub
 
-    ''' <summary>Grid layouts of id 12, print layouts of id 7 and filter rows of layout 5.</summary>
+    ''' <summary>Grid layouts of id 12, print layouts of id 7 and filter rows of layout 5 (two filters of one row each).</summary>
     Private Shared Function Counts() As Integer()
         Dim Cmd As New CustomCommand("StpListGridLayoutFilter")
         Cmd.Parameters("@LayoutId", 5)
@@ -73,7 +75,7 @@ Public Class PackageTests
         OpenDialog(
             Sub(Frm)
                 Frm.PackagePath.Text = Folder
-                Assert.Equal({"1", "1", "1", "1"}, {Frm.SqlQtyLbl.Text, Frm.GridLayQtyLbl.Text, Frm.PrintLayQtyLbl.Text, Frm.FilterQtyLbl.Text})
+                Assert.Equal({"1", "1", "1", "2"}, {Frm.SqlQtyLbl.Text, Frm.GridLayQtyLbl.Text, Frm.PrintLayQtyLbl.Text, Frm.FilterQtyLbl.Text})
                 Assert.True(Frm.SqlUpdateChk.Checked And Frm.GridLayChk.Checked And Frm.PrintLayChk.Checked And Frm.FilterChk.Checked And Frm.OkBtn.Enabled)
                 Assert.Equal("script notes", Frm.SqlUpdateDesciptionTxt.Text)
                 Frm.OkBtn.PerformClick()
@@ -86,7 +88,7 @@ Public Class PackageTests
                 Next
             End Sub)
         ' Add, then New only skips the existing names, Add adds again, Replace leaves one of each.
-        Assert.Equal({({1, 1, 1}), ({1, 1, 1}), ({2, 2, 2}), ({1, 1, 1})}, Seen)
+        Assert.Equal({({1, 1, 2}), ({1, 1, 2}), ({2, 2, 4}), ({1, 1, 2})}, Seen)
         Assert.Equal(PelvaVel.My.Resources.MsgUploadSuccessforScripts, Dialogs.Messages(0))
         Dim Stored = Layouts.LayoutsList(12).Rows(0)
         Assert.Equal("orders", Stored("LayoutName"))
@@ -94,7 +96,7 @@ Public Class PackageTests
         Assert.Equal("invoice", Layouts.PrintLayoutsList(7, False).Rows(0)("LayoutName"))
         Dim Cmd As New CustomCommand("StpListGridLayoutFilter")
         Cmd.Parameters("@LayoutId", 5)
-        Dim Filter = Cmd.Fill.Rows(0)
+        Dim Filter = Cmd.Fill.Select("DisplayText = 'Big orders'").Single
         Cmd.Dispose()
         Assert.Equal({"Amount", "Big orders", "[Amount] > 100"}, {Filter("Field"), Filter("DisplayText"), Filter("FilterText")})
     End Sub
@@ -138,6 +140,11 @@ Public Class PackageTests
                        Frm.PackagePath.Text = Folder
                        Assert.NotSame(Placeholder, Frm.GridLayImg.Image)
                        TestDatabase.Click(Frm.GridLayImg)
+                       ' A folder with no notes or pictures shows none of the first folder's.
+                       Frm.PackagePath.Text = Directory.CreateDirectory(Path.Combine(Folder, "empty")).FullName
+                       Assert.Same(Placeholder, Frm.GridLayImg.Image)
+                       Assert.Null(Frm.GridLayImg.Tag)
+                       Assert.Equal("", Frm.SqlUpdateDesciptionTxt.Text)
                    End Sub, Browse)
         Assert.Equal({"lay.bmp", "lay1.bmp", "lay2.bmp", "lay1.bmp", "True/True"}, Shown)
     End Sub

@@ -13,7 +13,7 @@ Public Class ServerSelectTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' OK's sa attempt leaves the program on the sa login; later tests need the program's own.
+        ' Later tests need the program's own login, whatever a failed test left.
         MyConnection.R_ConnectionUserName = "bastanuser"
         MyConnection.R_ConnectionUserPass = BelroroSqlSetting.mehruserpass
         If SavedSettings Is Nothing Then File.Delete(SettingFile) Else File.WriteAllLines(SettingFile, SavedSettings)
@@ -57,11 +57,14 @@ Public Class ServerSelectTests
     Public Sub ChosenDatabaseGoesToTheTopOfTheRecentListAndNamesTheMainWindow()
         Dim Old = TestDatabase.Create(), Chosen = TestDatabase.Create()
         BelroroSqlSetting.SaveAsDefaultCnnString(Old.CnnStringDisplay)
-        Dim Listed As New List(Of String), Recent As New List(Of String)
+        Dim Listed As New List(Of String), Recent As New List(Of String), Computers As New List(Of String)
         Using Main As New MainForm
             Main.Show()
             Dialogs.Run(Sub() TestDatabase.Click(Main.ServerSelectIMG),
                         Answer(Sub(Dialog)
+                            ' The computer list fills on its own, before any server list; the stand-in answers as this computer.
+                            DropDown(Dialog.CompuresBox)
+                            Computers.AddRange(Dialog.CompuresBox.Items.Cast(Of Object).Select(Function(I) I.ToString))
                             Dialog.CompuresBox.Text = "."
                             Dialog.ServersBox.Text = TestDatabase.Server
                             DropDown(Dialog.DatabasesBox)
@@ -69,6 +72,7 @@ Public Class ServerSelectTests
                             Dialog.DatabasesBox.SelectedIndex = Dialog.DatabasesBox.Items.IndexOf(Chosen.DatabaseName)
                             TestDatabase.Click(Dialog.OKBTN)
                         End Sub))
+            Assert.Contains(Environment.MachineName, Computers)
             Assert.Contains(Chosen.DatabaseName, Listed)
             Assert.DoesNotContain("master", Listed)
             Assert.Equal("./sqlexpress/" & Chosen.DatabaseName, Main.CurrentBelroroDbLBL.Text)
@@ -112,9 +116,9 @@ Public Class ServerSelectTests
             End Try
             Assert.Equal(1, Dialogs.Messages.Count)
             Assert.StartsWith(PelvaVel.My.Resources.CannotCreateBelroroUser, Dialogs.Messages(0))
-            Assert.Equal("sa", MyConnection.R_ConnectionUserName)
-            MyConnection.R_ConnectionUserName = "bastanuser"
-            MyConnection.R_ConnectionUserPass = BelroroSqlSetting.mehruserpass
+            ' sa only made the program's login: the program goes on with its own.
+            Assert.Equal("bastanuser", MyConnection.R_ConnectionUserName)
+            Assert.Equal(BelroroSqlSetting.mehruserpass, MyConnection.R_ConnectionUserPass)
             Assert.Equal(MyConnection.ConectionConectivityEnum.Ok, Main.CurrentCNN.TestConectivity)
 
             ' No login opens a database that isn't there: the dialog says so and stays open.

@@ -19,15 +19,23 @@ Public Class SwitchTests
         Dim Layouts = Path.Combine("testdata", Name & "lays")
         Directory.CreateDirectory(Layouts)
         File.WriteAllText(Path.Combine(Layouts, "mylayout.12"), "<layout/>")
+        ' A filter added first, then a package of new parts only, which keeps it.
+        Dim Filters = Path.Combine("testdata", Name & "filters"), NewOnly = Path.Combine("testdata", Name & "new")
+        Directory.CreateDirectory(Filters)
+        Directory.CreateDirectory(NewOnly)
+        File.WriteAllText(Path.Combine(Filters, "old.f5"), "Name" & vbCrLf & "Name" & vbCrLf & "[Name] = 'x'")
+        File.WriteAllText(Path.Combine(NewOnly, "recent.f5"), "Name" & vbCrLf & "Name" & vbCrLf & "[Name] LIKE 'A%'")
         Dim Settings = MySetting.GetAllLocalSettingLines()
         Try
             Using Main As New MainForm
                 RunSwitches(Main, "/? /sqlserver=.\SqlExpress /catalogname=" & Name & " /datapath=testdata\" & Name & ".mdf" &
-                            " /update=database /miladidate=True /addlayouts=.\testdata\" & Name & "lays")
-                Assert.Equal(3, Dialogs.Messages.Count)
+                            " /update=database /miladidate=True /addlayouts=.\testdata\" & Name & "lays" &
+                            " /addfilter=.\testdata\" & Name & "filters /packagenew=.\testdata\" & Name & "new")
+                Assert.Equal(6, Dialogs.Messages.Count)
                 Assert.StartsWith("Help on using", Dialogs.Messages(0))
-                Assert.Equal({PelvaVel.My.Resources.MsgUploadSuccessforScripts, String.Format(PelvaVel.My.Resources.UpdateGridLayoutsComplete, 1)},
-                             Dialogs.Messages.Skip(1))
+                Dim FiltersAdded = String.Format(PelvaVel.My.Resources.UpdateGridFilterssComplete, 1)
+                Assert.Equal({PelvaVel.My.Resources.MsgUploadSuccessforScripts, String.Format(PelvaVel.My.Resources.UpdateGridLayoutsComplete, 1),
+                              FiltersAdded, PelvaVel.My.Resources.MsgUploadSuccessforScripts, FiltersAdded}, Dialogs.Messages.Skip(1))
 
                 Dim Cnn = BelroroSqlSetting.GetDefaultConnection(False)
                 Assert.Equal(Name, Cnn.DatabaseName)
@@ -37,10 +45,13 @@ Public Class SwitchTests
                 Assert.Equal(1, CInt(Cnn.ExecuteScalar("select count(*) from sys.objects where name = 'CreateBastanUser'")))
                 Assert.Equal("true", MySetting.SqlGetSetting("Style.miladidate", ""))
                 Assert.Equal({"mylayout"}, PackageUpdatesform.GridLayout.LayoutsList(12).Rows.Cast(Of Data.DataRow).Select(Function(R) CStr(R("LayoutName"))))
+                Assert.Equal(2, CInt(Cnn.ExecuteScalar("select count(*) from GridLayoutFilters where LayoutId = 5")))
             End Using
         Finally
             MySetting.SaveAllLocalSettingLines(Settings)
             Directory.Delete(Layouts, True)
+            Directory.Delete(Filters, True)
+            Directory.Delete(NewOnly, True)
         End Try
         BelroroSqlSetting.DetachDB(TestDatabase.Server, Name)
         File.Delete(Path.Combine("testdata", Name & ".mdf"))

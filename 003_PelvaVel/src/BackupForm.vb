@@ -86,9 +86,9 @@ Public Class BackupForm
         Return IIf(PathBox.Text.EndsWith("\"), PathBox.Text, PathBox.Text & "\") + FilenameBox.Text + Ext
     End Function
     Private Function GetFileName2(ByVal Ziped As Boolean) As String
-        ' The second folder is optional. When it is blank, no file name is built and no prompt is
-        ' shown.
-        If PathBox2.Text = "" Then
+        ' The second folder is optional. When it or the file name is blank, no file name is built
+        ' and no prompt is shown.
+        If PathBox2.Text = "" Or FilenameBox.Text.Length = 0 Then
             Return ""
         End If
 

@@ -37,11 +37,11 @@ Public Class BelroroBackup
             BelroroSqlSetting.ShrinkDataBase(DefaultConnection)
             RaiseEvent BackingUpDatabase()
             BackUpDatabase(tmpFile)
+            ' The server wrote the file to its local c:\belroro_temp; this process reads it back
+            ' through that computer's belroro_temp share.
+            If DefaultConnection.IsSqlClient Then tmpFile = "\\" & DefaultConnection.ComputerName & "\belroro_temp\temp.bak"
             If ZipIt Then
                 RaiseEvent zippingFile()
-                ' The server wrote the file to its local c:\belroro_temp; this process reads it
-                ' back through that computer's belroro_temp share.
-                If DefaultConnection.IsSqlClient Then tmpFile = "\\" & DefaultConnection.ComputerName & "\belroro_temp\temp.bak"
                 ZipFile(tmpFile, FileName, CompressionMode.Compress)
             Else
                 IO.File.Copy(tmpFile, FileName, True)
@@ -77,6 +77,7 @@ Public Class BelroroBackup
             BelroroSqlSetting.ShrinkDataBase(DefaultConnection)
             RaiseEvent BackingUpDatabase()
             BackUpDatabase(tmpFile)
+            If DefaultConnection.IsSqlClient Then tmpFile = "\\" & DefaultConnection.ComputerName & "\belroro_temp\temp.bak"
             IO.File.Move(tmpFile, FileName)
             Return True
         Catch ex As Exception

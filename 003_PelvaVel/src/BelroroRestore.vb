@@ -35,6 +35,8 @@ Public Class BelroroRestore
         Catch ex As Exception
             MyMsg.MyErrorMsgBox(ex , ,, PublicFunctions.EmailErrMsg(ex, System.Reflection.MethodBase.GetcurrentMethod()))
         Finally
+            ' The copy is deleted through the share it was written to.
+            If DefaultConnection.IsSqlClient Then tmpFile = "\\" & DefaultConnection.ComputerName & "\belroro_temp\temp.bak"
             Try
                 My.Computer.FileSystem.DeleteFile(tmpFile)
             Catch exp As Exception
@@ -51,8 +53,11 @@ Public Class BelroroRestore
 
         CustomCommand.ClearAllPools()
         Dim cmd As New CustomCommand(sqlString , MasterCnn, CommandType.Text, Nothing, True, True, 400)
-        cmd.Execute()
-        cmd.Dispose()
+        Try
+            cmd.Execute()
+        Finally
+            cmd.Dispose()
+        End Try
     End Sub
 
 

@@ -59,8 +59,9 @@ Friend Class MainForm
         ' switches the tool to unattended mode.
         If InputLine.Contains("/") Then
             ' End follows straight after, so in unattended mode the form is never shown and Load
-            ' never fires. InitializeDllVariables therefore does not run before any command-line
+            ' never fires. InitializeDllVariables therefore runs here, before any command-line
             ' task.
+            InitializeDllVariables()
             InitializeProgram(InputLine)
             End
         End If
@@ -225,7 +226,7 @@ Friend Class MainForm
                     If updater.Update Then
                         PackageUpdatesform.GridLayout.UpdateGridLays(Param, CurrentCNN, False, True, False)
                         PackageUpdatesform.GridLayout.UpdatePrintLays(Param, CurrentCNN, False, True, False)
-                        PackageUpdatesform.GridLayout.UpdateFilters(Param, CurrentCNN, False, True, True)
+                        PackageUpdatesform.GridLayout.UpdateFilters(Param, CurrentCNN, False, True, False)
                     End If
                 Catch ex As Exception
                     MyMsg.MyErrorMsgBox(ex, "", False, EmailErrMsg(ex, System.Reflection.MethodBase.GetCurrentMethod, ""))

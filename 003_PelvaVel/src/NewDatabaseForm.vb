@@ -163,8 +163,7 @@ Public Class NewDatabaseForm
             ' existing ones.
             myConnections.Add(newConString)
             For Each line In current
-                line = line.ToLower
-                If Not line.StartsWith("0*/cnnstring") Then Continue For
+                If Not line.ToLower.StartsWith("0*/cnnstring") Then Continue For
                 myConnections.Add(line.Remove(0, "0*/cnnstring00/*".Length))
             Next
 
@@ -200,7 +199,8 @@ Public Class NewDatabaseForm
 
     Private Sub BackupPath_ButtonClick(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles BackupPath.ButtonClick
         Try
-            If BackupPath.Text <> "" Then OpenFileDialog1.InitialDirectory = BackupPath.Text
+            ' The box holds a folder at first and the chosen backup file later.
+            If BackupPath.Text <> "" Then OpenFileDialog1.InitialDirectory = If(IO.File.Exists(BackupPath.Text), IO.Path.GetDirectoryName(BackupPath.Text), BackupPath.Text)
             OpenFileDialog1.Filter = "Bakup file (mbk.bak,hbk.bak)|*.mbk.bak;*.hbk.bak"
             OpenFileDialog1.DefaultExt = "mbk.bak"
             OpenFileDialog1.CheckFileExists = True

@@ -17,6 +17,15 @@ Public Class PackageUpdatesform
     Private Sub PackagePath_EditValueChanged(sender As Object, e As EventArgs) Handles PackagePath.EditValueChanged
         ' An empty or Nothing EditValue fails Directory.Exists, so it takes the Else branch.
         Dim CurrentPath As String = PackagePath.EditValue
+        ' What the previous folder showed goes first: its notes, its previews (whose files are let
+        ' go) and the viewer's folders. The new folder's files fill them again.
+        SqlUpdateDesciptionTxt.Text = "" : LayCommentBox.Text = "" : PrintCommentBox.Text = "" : FilterCommentBox.Text = ""
+        For Each Preview In {GridLayImg, PrintLayImg}
+            Dim Shown As Image = Preview.Image
+            Preview.Image = DefaultIMG
+            If Shown IsNot Nothing And Shown IsNot DefaultIMG Then Shown.Dispose()
+            Preview.Tag = Nothing
+        Next
         If Directory.Exists(CurrentPath) Then
             SqlQtyLbl.Text = SqlQty(CurrentPath)
             GridLayQtyLbl.Text = GridLayQty(CurrentPath)
@@ -204,6 +213,7 @@ Public Class PackageUpdatesform
             frm.DefaultCnn = Cnn
             frm.TopMost = True
             frm.ShowDialog()
+            frm.Dispose()
         Catch ex As Exception
         End Try
     End Sub
@@ -271,6 +281,8 @@ Public Class PackageUpdatesform
                                     cmd.Execute()
                                     cmd.Dispose()
                                 Catch ex As Exception
+                                    ' A failed delete stops the import, which would otherwise add the files again.
+                                    Throw
                                 End Try
                             End If
                         End If
@@ -440,7 +452,8 @@ Public Class PackageUpdatesform
                                     cmd.Execute()
                                     cmd.Dispose()
                                 Catch ex As Exception
-
+                                    ' A failed delete stops the import, which would otherwise add the files again.
+                                    Throw
                                 End Try
                             End If
                         End If
@@ -594,6 +607,8 @@ Public Class PackageUpdatesform
                                     cmd.Execute()
                                     cmd.Dispose()
                                 Catch ex As Exception
+                                    ' A failed delete stops the import, which would otherwise add the files again.
+                                    Throw
                                 End Try
                             End If
                         End If
@@ -604,8 +619,9 @@ Public Class PackageUpdatesform
                             Dim dt As DataTable = cmd.Fill
                             cmd.Dispose()
                             ' The title comes from the file's header line. With no header it is
-                            ' "".
+                            ' the file name, as ImportFilterToFile stores it.
                             Dim FilterTitle As String = GetFilterFileTitle(f)
+                            If FilterTitle = "" Then FilterTitle = NameWithoutExtension
                             Dim e As Boolean = False
                             For Each lr As DataRow In dt.Rows
                                 If lr("DisplayText") = FilterTitle Then
@@ -619,8 +635,8 @@ Public Class PackageUpdatesform
                             Try
                                 ' OverwriteFilterTitle is True, so a header title replaces the
                                 ' file name as the filter's title. CreateFilter shows its own
-                                ' errors and does not rethrow, so this Catch only sees errors from
-                                ' reading the file.
+                                ' errors and then rethrows, so a filter that was not created is
+                                ' not counted.
                                 GridLayout.ImportFilterToFile(Extension.TrimStart("."), f, NameWithoutExtension, True)
                                 UpdateCounter = UpdateCounter + 1
                             Catch ex As Exception
@@ -676,6 +692,7 @@ Public Class PackageUpdatesform
                             Dim dt As DataTable = cmd.Fill
                             cmd.Dispose()
                             Dim FilterTitle As String = GetFilterFileTitle(f)
+                            If FilterTitle = "" Then FilterTitle = NameWithoutExtension
                             Dim e As Boolean = False
                             For Each lr As DataRow In dt.Rows
                                 If lr("DisplayText") = FilterTitle Then
@@ -729,8 +746,8 @@ Public Class PackageUpdatesform
         End Sub
 
         ''' <summary>
-        ''' Writes one row per field under a single transaction. Any failure rolls back every row
-        ''' and is shown to the user. The exception does not reach the caller.
+        ''' Writes one row per field under a single transaction. Any failure rolls back every row,
+        ''' is shown to the user and then reaches the caller.
         ''' </summary>
         Public Shared Sub CreateFilter(ByVal LayoutId As Integer, ByVal FilterTitle As String,
             ByVal Fields() As String, ByVal FilterText() As String)
@@ -766,7 +783,7 @@ Public Class PackageUpdatesform
                 End Try
             Catch ex As Exception
                 MyErrorMsgBox(ex, "", False, EmailErrMsg(ex, System.Reflection.MethodBase.GetCurrentMethod, ""))
-
+                Throw
             End Try
         End Sub
 

@@ -8,12 +8,13 @@ Friend Module PublicFunctions
         EmailErrMsg &= vbCrLf & "OS Version: " & My.Computer.Info.OSFullName & " - " & My.Computer.Info.OSVersion
         EmailErrMsg &= vbCrLf & "App Version: " & My.Application.Info.Version.ToString
         EmailErrMsg &= vbCrLf & "Exe Path: " & Application.ExecutablePath
-        ' Each listed literal in the connection string is swapped for a substitute before the text
-        ' is mailed. Replace is case-sensitive, so differently cased text stays unchanged.
-        EmailErrMsg &= vbCrLf & "ConnectionString: " & MainForm.CurrentCNN.ConnectionString _
-                                                            .Replace("elnotec", "belroro") _
-                                                            .Replace("bastanuser", "belroro") _
-                                                            .Replace(7943.ToString, 2000.ToString)
+        ' The password is taken out of the connection string before the text is mailed, whatever
+        ' the login. The builder matches keys case-insensitively.
+        Dim CnnBuilder As New System.Data.Common.DbConnectionStringBuilder()
+        CnnBuilder.ConnectionString = MainForm.CurrentCNN.ConnectionString
+        CnnBuilder.Remove("Password")
+        CnnBuilder.Remove("Pwd")
+        EmailErrMsg &= vbCrLf & "ConnectionString: " & CnnBuilder.ConnectionString
         EmailErrMsg &= vbCrLf & "Exeption.Function Name: " & ErrMethod.ReflectedType.FullName & "." & ErrMethod.Name
         EmailErrMsg &= vbCrLf & "Exeption.Message: " & ex.Message
         ' When ex has no inner exception, this line throws and is skipped.

@@ -54,19 +54,22 @@ Friend Class ServerSelectForm
             Else
                 'Make Database User
                 'Try Make Database User With Windows
-                Dim Cnn As New MySqlServer.MyConnection(".", ServersBox.Text, "master", CInt(ConnectionTimeOutTxt.EditValue), True, False, False, 30, 0)
+                Dim Cnn As New MySqlServer.MyConnection(CompuresBox.Text, ServersBox.Text, "master", CInt(ConnectionTimeOutTxt.EditValue), True, False, False, 30, 0)
                 BelroroSqlSetting.MakeDatabaseUser(Cnn, False, True)
                 Dim DefaultConnection2 As New MySqlServer.MyConnection(CompuresBox.Text, ServersBox.Text, DatabasesBox.Text, CInt(ConnectionTimeOutTxt.EditValue), False, False, False, 30, 0)
                 If DefaultConnection2.TestConectivity = MySqlServer.MyConnection.ConectionConectivityEnum.Connected Then
                     Me.DialogResult = DialogResult.OK
                     Me.Hide()
                 Else
-                    ' These credentials are set on the class, not this instance, and nothing here
-                    ' restores them.
+                    ' These credentials are set on the class, not this instance: sa only makes the
+                    ' program's login, then the program's own credentials come back.
+                    Dim UserName As String = MySqlServer.MyConnection.R_ConnectionUserName, UserPass As String = MySqlServer.MyConnection.R_ConnectionUserPass
                     MySqlServer.MyConnection.R_ConnectionUserName = "sa"
                     MySqlServer.MyConnection.R_ConnectionUserPass = My.Settings.Sa_SqlUserPass
                     Dim Cnn2 As New MySqlServer.MyConnection(CompuresBox.Text, ServersBox.Text, "master", CInt(ConnectionTimeOutTxt.EditValue), False, False, False, 30, 0)
                     BelroroSqlSetting.MakeDatabaseUser(Cnn2, False, True)
+                    MySqlServer.MyConnection.R_ConnectionUserName = UserName
+                    MySqlServer.MyConnection.R_ConnectionUserPass = UserPass
                     Dim DefaultConnection3 As New MySqlServer.MyConnection(CompuresBox.Text, ServersBox.Text, DatabasesBox.Text, CInt(ConnectionTimeOutTxt.EditValue), False, False, False, 30, 0)
                     If DefaultConnection3.TestConectivity = MySqlServer.MyConnection.ConectionConectivityEnum.Connected Then
                         Me.DialogResult = DialogResult.OK
@@ -123,6 +126,7 @@ Friend Class ServerSelectForm
             Return Nothing
         Finally
             Cursor.Release()
+            Form.Dispose()
         End Try
     End Function
     Private Sub SaveAllRecent()

@@ -39,7 +39,8 @@ Public Class SqlEnginesInfo
             Dim dtTable = SqlDataSourceEnumerator.Instance.GetDataSources()
             Servers.Clear()
             For Each row As DataRow In dtTable.Rows
-                Servers.Add(New SqlServer(row("ServerName"), row("InstanceName")))
+                ' A default instance has no instance name (a database null), which gives "".
+                Servers.Add(New SqlServer(row("ServerName"), row("InstanceName").ToString))
             Next
         Catch : Finally
             MustFillSqlServer = False
@@ -70,6 +71,8 @@ Public Class SqlEnginesInfo
         End Try
     End Sub
     Friend Shared Sub FillComputers(CMB As ComboBox)
+        ' The computers come from the server scan, which runs here if no list has asked for it yet.
+        FillSqlServers()
         CMB.Items.Clear()
         Dim cm As New MouseCursor(Nothing, Nothing)
         Try
@@ -133,7 +136,11 @@ Public Class SqlEnginesInfo
                 End If
                 ' A database counts as a product database only if it contains an object named
                 ' 'CreateBastanUser'.
-                Detected = CInt(conn.ExecuteScalar("select count([name]) as OP from  sys.objects where [name] = 'CreateBastanUser'"))
+                ' A database that is offline or refuses the login is skipped; the rest are checked.
+                Try
+                    Detected = CInt(conn.ExecuteScalar("select count([name]) as OP from  sys.objects where [name] = 'CreateBastanUser'"))
+                Catch ex As Exception
+                End Try
                 If Detected > 0 Then
                     Result.Add(New BelroroDBList(computer, server, DBname))
                 End If
