@@ -46,6 +46,12 @@ Public Class SwitchTests
                 Assert.Equal("true", MySetting.SqlGetSetting("Style.miladidate", ""))
                 Assert.Equal({"mylayout"}, PackageUpdatesform.GridLayout.LayoutsList(12).Rows.Cast(Of Data.DataRow).Select(Function(R) CStr(R("LayoutName"))))
                 Assert.Equal(2, CInt(Cnn.ExecuteScalar("select count(*) from GridLayoutFilters where LayoutId = 5")))
+
+                ' A server without an instance is the computer's default instance, where the stand-in listens too.
+                RunSwitches(Main, "/sqlserver=. /catalogname=" & Name)
+                Assert.Empty(Dialogs.Messages)
+                Assert.Equal("", BelroroSqlSetting.GetDefaultConnection(False).ServerName)
+                Assert.Equal(MyConnection.ConectionConectivityEnum.Ok, Main.CurrentCNN.TestConectivity)
             End Using
         Finally
             MySetting.SaveAllLocalSettingLines(Settings)

@@ -270,16 +270,16 @@ Friend Class MainForm
 
         Try
             If Not DataPath Is Nothing And Not Catalog Is Nothing And Not Server Is Nothing Then
-                ' The server must be given as computer\instance. Without a backslash, index (1)
-                ' throws, and the Catch below reports the error and ends the process.
-                BelroroSqlSetting.AttachDataBastToBelroro(Server.Split("\")(1), Catalog, DataPath)
+                ' The server is given as computer\instance; without a backslash it is the
+                ' computer's default instance, whose name is "".
+                BelroroSqlSetting.AttachDataBastToBelroro((Server & "\").Split("\")(1), Catalog, DataPath)
 
             End If
 
             If Not Server Is Nothing And Not Catalog Is Nothing Then
                 ' The part before the backslash is taken as the computer name and the part after
                 ' it as the instance.
-                Dim Cnn As New MyConnection(Server.Split("\")(0), Server.Split("\")(1), Catalog, 30, False, False, False, 30, 0)
+                Dim Cnn As New MyConnection(Server.Split("\")(0), (Server & "\").Split("\")(1), Catalog, 30, False, False, False, 30, 0)
                 BelroroSqlSetting.SaveAsDefaultCnnString(Cnn.CnnStringDisplay)
             End If
         Catch ex As Exception
