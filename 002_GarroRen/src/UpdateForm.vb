@@ -551,10 +551,11 @@ Public Class UpdateForm
         IsExtractUpdateFile = True
         UpdateList = IO.File.ReadAllLines(UpdateFilesPath & "\UpdateList.txt")
         Dim CanUpdateList As New List(Of String)
+        ' Versions are compared part by part as numbers, so 1.0.10 is newer than 1.0.9.
         Dim ItemVersion As System.Version = Nothing, DbVersion As System.Version = Nothing
+        System.Version.TryParse(DataBaseVersion, DbVersion)
         For Each Item As String In UpdateList
-            ' Versions are compared part by part as numbers, so 1.0.10 is newer than 1.0.9.
-            If System.Version.TryParse(Item, ItemVersion) AndAlso System.Version.TryParse(DataBaseVersion, DbVersion) AndAlso ItemVersion > DbVersion Then
+            If DbVersion IsNot Nothing AndAlso System.Version.TryParse(Item, ItemVersion) AndAlso ItemVersion > DbVersion Then
                 CanUpdateList.Add(Item)
             End If
         Next

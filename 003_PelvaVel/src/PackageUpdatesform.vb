@@ -8,8 +8,8 @@ Imports PelvaVel.CommonTools.PublicFunctions
 ''' </summary>
 Public Class PackageUpdatesform
     ''' <summary>
-    ''' Holds the placeholder picture from the designer. Both previews go back to it when the path
-    ''' stops pointing at a folder.
+    ''' Holds the placeholder picture from the designer. Both previews go back to it whenever the
+    ''' path changes, before the new folder's pictures are read.
     ''' </summary>
     Dim DefaultIMG As Image
     Dim DefaultCnn As MySqlServer.MyConnection
@@ -43,11 +43,6 @@ Public Class PackageUpdatesform
         Else
             ' OK stays disabled until the path names an existing folder.
             OkBtn.Enabled = False
-            GridLayImg.Image = DefaultIMG
-            PrintLayImg.Image = DefaultIMG
-            GridLayImg.Tag = Nothing
-            PrintLayImg.Tag = Nothing
-            SqlUpdateDesciptionTxt.Text = ""
             SqlQtyLbl.Text = ""
             GridLayQtyLbl.Text = ""
             PrintLayQtyLbl.Text = ""
