@@ -9,7 +9,7 @@ Public Class UpdateFilesTests
     ' which under the test runner holds the runner's own arguments, so they are set in its fields.
     Private Function RunWizard(Flag As Boolean, Log As String) As WizardCopyFile
         Dim Wizard As New WizardCopyFile()
-        GetType(WizardCopyFile).GetField("ResDate", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wizard, Flag)
+        GetType(WizardCopyFile).GetField("IsSuccess", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wizard, Flag)
         GetType(WizardCopyFile).GetField("ErrDataStr", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wizard, Log)
         Wizard.Show()
         Dim Until = Now.AddSeconds(30)

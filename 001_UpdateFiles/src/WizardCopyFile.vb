@@ -3,38 +3,36 @@ Imports DevExpress.Utils
 Imports DevExpress.XtraEditors
 
 Public Class WizardCopyFile
-    Dim arguments() As String = Environment.GetCommandLineArgs()
     Dim UpdateFilesPath As String = Application.StartupPath & "\Update_Files"
-    Dim ResDate As Boolean = False
+    Dim IsSuccess As Boolean = False
     Dim ErrDataStr As String = ""
-    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub WizardCopyFile_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            Dim Strng As String = Microsoft.VisualBasic.Command()
-            Dim spName() As String = Strng.Split("$"c)
+            Dim Parts() As String = Microsoft.VisualBasic.Command().Split("$"c)
             ' The command line is split on "$": the first part must parse as a Boolean and the
-            ' second is earlier error text. If either is missing, the error is swallowed and
-            ' ResDate stays False, so the error page is shown.
-            ResDate = CBool(spName(0))
-            ErrDataStr = spName(1)
+            ' second is earlier error text. If the first is missing or no Boolean, the error is
+            ' swallowed and IsSuccess stays False, so the error page is shown.
+            IsSuccess = CBool(Parts(0))
+            ErrDataStr = Parts(1)
         Catch ex As Exception
 
         End Try
     End Sub
     Public Sub CopyFile()
-        Dim FilterToCopy() As String = {}
+        Dim FilesToCopy() As String = {}
         Dim message As String = ""
         Dim Counter As Integer
         Dim CounterError As Integer
         ' A missing update folder is an error of the update, shown on the error page below.
         Try
-            FilterToCopy = IO.Directory.GetFiles(UpdateFilesPath + "\BelroroFiles")
+            FilesToCopy = IO.Directory.GetFiles(UpdateFilesPath + "\BelroroFiles")
         Catch exp As Exception
             message = exp.Message + Environment.NewLine + Environment.NewLine
             CounterError = CounterError + 1
         End Try
-        FilesProgressBar.Maximum = FilterToCopy.Count
+        FilesProgressBar.Maximum = FilesToCopy.Count
         FilesProgressBar.Minimum = 0
-        For Each sourceFile As String In FilterToCopy
+        For Each sourceFile As String In FilesToCopy
             ' Maps the update file to the installed file, e.g.
             ' StartupPath\Update_Files\BelroroFiles\a.dll becomes StartupPath\a.dll.
             Dim oldpath = Replace(sourceFile, UpdateFilesPath + "\BelroroFiles", Application.StartupPath)
@@ -62,7 +60,7 @@ Public Class WizardCopyFile
             End Try
         Next
         ' The success page requires both no copy failures and a True startup flag.
-        If CounterError = 0 And ResDate = True Then
+        If CounterError = 0 And IsSuccess = True Then
             CompletionWizardPage1.Text = My.Resources.SuccecfulAction
             Errormemo.Visible = False
             WizardControl1.SetNextPage()
@@ -81,10 +79,10 @@ Public Class WizardCopyFile
         System.Threading.Thread.Sleep(1000)
         CopyFile()
     End Sub
-    Public Sub FinishClik() Handles WizardControl1.FinishClick
+    Public Sub WizardControl1_FinishClick() Handles WizardControl1.FinishClick
         Close()
     End Sub
-    Public Sub CloseClik() Handles WizardControl1.CancelClick
+    Public Sub WizardControl1_CancelClick() Handles WizardControl1.CancelClick
         Close()
     End Sub
 End Class
