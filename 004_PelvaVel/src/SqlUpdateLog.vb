@@ -6,16 +6,16 @@ Public Class SqlUpdateLog
     Public Shared Sub CustomShow(datasource As Collection)
         ' An empty list shows no dialog.
         If datasource.Count = 0 Then Exit Sub
-        Dim CPCL As New SqlUpdateLog
-        CPCL.CenterToScreen()
+        Dim frm As New SqlUpdateLog
+        frm.CenterToScreen()
         ' Items need properties named ScriptName, Resault and ErrorType to fill the grid columns.
-        CPCL.GridControl1.DataSource = datasource
-        CPCL.TopMost = True
-        CPCL.ShowDialog()
-        CPCL.Dispose()
+        frm.GridControl1.DataSource = datasource
+        frm.TopMost = True
+        frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Try
             ' Each save overwrites the previous scriptlog.htm.
             GridView1.ExportToHtml(AppCurrentDir() & "scriptlog.htm")
