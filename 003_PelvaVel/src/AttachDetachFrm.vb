@@ -108,7 +108,7 @@ Friend Class AttachDetachFrm
         SqlEnginesInfo.FillServers(".", DetachServerBox, False)
     End Sub
 
-    Private Sub AttachServerNameBox_TextChanged(sender As Object, e As EventArgs) Handles DetachServerBox.TextChanged, AttachServerNameBox.TextChanged
+    Private Sub ServerBox_TextChanged(sender As Object, e As EventArgs) Handles DetachServerBox.TextChanged, AttachServerNameBox.TextChanged
         DetachDBNameBox.Tag = Nothing
         DetachDBNameBox.Tag = Nothing
     End Sub
@@ -117,7 +117,7 @@ Friend Class AttachDetachFrm
 
     End Sub
 
-    Private Sub DetachPathTxt_ButtonClick1(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles DetachPathTxt.ButtonClick
+    Private Sub DetachPathTxt_ButtonClick(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles DetachPathTxt.ButtonClick
         ' Reads the file path from a connection built from the server and period boxes as typed.
         Me.DetachPathTxt.Text = New PelvaVel.MySqlServer.MyConnection("", Me.DetachServerBox.Text, Me.DetachDBNameBox.Text, 30, True, False, False, 30, 0).PhyisicalName
     End Sub

@@ -18,7 +18,7 @@ Public Class BackupForm
         OperationStatusLay.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         BackupRestorLBL.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
     End Sub
-    Private Sub FileTextBox_ButtonClick(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles PathBox.ButtonClick, PathBox2.ButtonClick
+    Private Sub PathBox_ButtonClick(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles PathBox.ButtonClick, PathBox2.ButtonClick
         Try
             Try
                 ' A failure to preset the folder is ignored so the dialog still opens.
@@ -33,7 +33,7 @@ Public Class BackupForm
             MyErrorMsgBox(ex, "", False, EmailErrMsg(ex, Reflection.MethodBase.GetCurrentMethod, ""))
         End Try
     End Sub
-    Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles CloseBTN.Click
+    Private Sub CloseBTN_Click(sender As Object, e As EventArgs) Handles CloseBTN.Click
         Me.Close()
     End Sub
     Private Sub PathBox_GotFocus(sender As Object, e As EventArgs) Handles PathBox.GotFocus, PathBox2.GotFocus
@@ -99,7 +99,7 @@ Public Class BackupForm
         End If
         Return IIf(PathBox2.Text.EndsWith("\"), PathBox2.Text, PathBox2.Text & "\") + FilenameBox.Text + Ext
     End Function
-    Private Sub BackupRestoreBtn_Click(sender As Object, e As EventArgs) Handles BackUpBTN.Click
+    Private Sub BackUpBTN_Click(sender As Object, e As EventArgs) Handles BackUpBTN.Click
         Try
             If Not IO.Directory.Exists(IIf(PathBox.Text.EndsWith("\"), PathBox.Text, PathBox.Text & "\")) Then
                 MyMsgBox(My.Resources.PathNotFound, MsgBoxStyle.Exclamation, "", Nothing, "")

@@ -343,7 +343,7 @@ Friend Class MainForm
         CenterToScreen()
     End Sub
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles BelroroUserLoginPic.Click
+    Private Sub BelroroUserLoginPic_Click(sender As Object, e As EventArgs) Handles BelroroUserLoginPic.Click
         Try
 
         Catch ex As Exception
@@ -352,7 +352,7 @@ Friend Class MainForm
 
     End Sub
 
-    Private Sub Testpic_Click(sender As Object, e As EventArgs) Handles TestPic.Click
+    Private Sub TestPic_Click(sender As Object, e As EventArgs) Handles TestPic.Click
         ' No failure message is needed here, because ValidConnection has already shown one.
         If ValidConnection() IsNot Nothing Then
             MyMsg.MyMsgBox(My.Resources.CnnTestSuccess, MsgBoxStyle.OkOnly, "", Nothing, "")
@@ -379,7 +379,7 @@ Friend Class MainForm
         PackageUpdatesform.CustomShow(CurrentCNN)
     End Sub
 
-    Private Sub PictureBox1_Click_1(sender As Object, e As EventArgs) Handles PictureBox1.Click
+    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
         If NewDatabaseForm.CustomShow(CurrentCNN, Me) Then SetDefaultConnection()
     End Sub
 

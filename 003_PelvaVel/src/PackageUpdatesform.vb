@@ -146,7 +146,7 @@ Public Class PackageUpdatesform
         End If
     End Sub
 
-    Private Sub PackageUpdateFrm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub PackageUpdatesform_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' This runs before any folder is chosen, so it captures the designer image.
         DefaultIMG = GridLayImg.Image
     End Sub

@@ -153,7 +153,7 @@ Friend Class ServerSelectForm
         Next
         MySetting.SaveAllLocalSettingLines(NewArray)
     End Sub
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles RemoveFromListBtn.Click
+    Private Sub RemoveFromListBtn_Click(sender As Object, e As EventArgs) Handles RemoveFromListBtn.Click
         Try
             If RecentConfigBox.SelectedIndex >= 0 Then
                 Dim Item As MyObjects.ComboItem = RecentConfigBox.SelectedItem
@@ -193,7 +193,7 @@ Friend Class ServerSelectForm
 
     End Sub
 
-    Private Sub ServersBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ServersBox.TextChanged
+    Private Sub ServersBox_TextChanged(sender As Object, e As EventArgs) Handles ServersBox.TextChanged
         DatabasesBox.Tag = Nothing
     End Sub
 
@@ -221,7 +221,7 @@ Friend Class ServerSelectForm
 
     End Sub
 
-    Private Sub ServersBox_SelectedIndexChanged_1(sender As Object, e As EventArgs) Handles ServersBox.SelectedIndexChanged
+    Private Sub ServersBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ServersBox.SelectedIndexChanged
 
     End Sub
 End Class
