@@ -1,6 +1,5 @@
 Imports System.Data.SqlClient
 Imports PelvaVel.MySqlServer
-Imports CommonTools
 Imports PelvaVel.myTools.IOTools
 Imports System.Reflection
 Friend Class AttachDetachFrm

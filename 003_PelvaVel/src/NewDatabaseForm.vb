@@ -1,5 +1,4 @@
 Imports DevExpress.Utils
-Imports CommonTools
 
 Public Class NewDatabaseForm
 

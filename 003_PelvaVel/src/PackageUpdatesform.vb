@@ -1,6 +1,5 @@
 Imports System.IO
 Imports Path_IO = System.IO
-Imports PelvaVel.CommonTools.PublicFunctions
 
 ''' <summary>
 ''' Package import dialog. It counts the parts in a folder, shows their notes and previews, and

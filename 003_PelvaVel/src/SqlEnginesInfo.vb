@@ -1,6 +1,5 @@
 Imports System.Data.Sql
 Imports Microsoft.Win32
-Imports PelvaVel.Enums
 Imports PelvaVel.myTools
 
 Public Class SqlEnginesInfo
