@@ -109,7 +109,6 @@ Friend Class AttachDetachFrm
 
     Private Sub ServerBox_TextChanged(sender As Object, e As EventArgs) Handles DetachServerBox.TextChanged, AttachServerNameBox.TextChanged
         DetachDBNameBox.Tag = Nothing
-        DetachDBNameBox.Tag = Nothing
     End Sub
 
     Private Sub DataPathTxt_EditValueChanged(sender As Object, e As EventArgs)

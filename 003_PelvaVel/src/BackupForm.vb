@@ -41,7 +41,6 @@ Public Class BackupForm
     End Sub
     Private Sub Form_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
-            Dim Name As String = Me.Name
             ' Bounds are saved only in the Normal state, so a maximized or minimized window does
             ' not replace the remembered size.
             If Me.WindowState = FormWindowState.Normal Then
@@ -55,7 +54,6 @@ Public Class BackupForm
     End Sub
     Private Sub Form_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            Dim Name As String = Me.Name
             Dim Bound As String = SqlGetSetting("Interface." & Name & "bound", "", MySetting.SettingType.Default, Name & "Bound")
             If Bound <> "" Then Me.Bounds = ConvertSrtingToBound(Bound)
             Me.WindowState = FormWindowState.Normal

@@ -51,8 +51,7 @@ Public Class BelroroRestore
         Dim masterCnn As New MyConnection(DefaultConnection.ComputerName,  DefaultConnection.ServerName, "master", DefaultConnection.ConnectionTimeOut, True)
         Dim sqlString As String = "RESTORE DATABASE [" & Replace(DefaultConnection.DatabaseName, "]", "]]") & "] FROM  DISK = N'" & Replace(FileName, "'", "''") & "' WITH  FILE = 1,  NOUNLOAD,  REPLACE,  STATS = 10 "
 
-        CustomCommand.ClearAllPools()
-        Dim cmd As New CustomCommand(sqlString , MasterCnn, CommandType.Text, Nothing, True, True, 400)
+        Dim cmd As New CustomCommand(sqlString , masterCnn, CommandType.Text, Nothing, True, True, 400)
         Try
             cmd.Execute()
         Finally

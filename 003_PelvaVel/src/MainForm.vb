@@ -200,8 +200,8 @@ Friend Class MainForm
                 CurrentCNN.SuspendUser = True
                 Try
                     If Param Is Nothing Then Exit Sub
-                    Dim updaterr As New MySqlServer.SQLDataBaseUpdate(CurrentCNN, Param)
-                    updaterr.Update()
+                    Dim updater As New MySqlServer.SQLDataBaseUpdate(CurrentCNN, Param)
+                    updater.Update()
                 Catch ex As Exception
                     MyMsg.MyErrorMsgBox(ex, "", False, EmailErrMsg(ex, System.Reflection.MethodBase.GetCurrentMethod, ""))
                 End Try

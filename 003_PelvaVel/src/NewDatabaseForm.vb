@@ -14,7 +14,7 @@ Public Class NewDatabaseForm
             If Not newForm.CurrentDataPath.EndsWith("\") Then newForm.CurrentDataPath &= "\"
             newForm.OldDatabaseNameBox.EditValue = Cnn.DatabaseName
             newForm.ServerNameBox.EditValue = Cnn.ServerName
-            newForm.BackupPath.EditValue = MySetting.RegGetSetting("BackUpPath", "c:\", CType(0, MySetting.SettingType), Nothing)
+            newForm.BackupPath.EditValue = MySetting.RegGetSetting("BackUpPath", "c:\", MySetting.SettingType.Default, Nothing)
             newForm.ShowDialog(OwnerForm)
             ' True only when OkBtn finished and set DialogResult to OK.
             Return newForm.DialogResult = DialogResult.OK
@@ -30,7 +30,7 @@ Public Class NewDatabaseForm
 
     Private Sub OkBtn_Click(sender As Object, e As EventArgs) Handles OkBtn.Click
         ' Released in Finally, so the cursor is restored on every Exit Sub and error.
-        Dim M As New MouseCursor(Nothing, Nothing)
+        Dim Cur As New MouseCursor(Nothing, Nothing)
         Try
             Try
                 If Not IO.File.Exists(BackupPath.EditValue) Then
@@ -56,14 +56,14 @@ Public Class NewDatabaseForm
                                                           1000,
                                                           0)
                 Dim res As New BelroroRestore(newCnn)
-                Dim myDataPath = CStr(BackupPath.EditValue)
+                Dim BackupFile = CStr(BackupPath.EditValue)
 
                 'handle zip folder
-                Dim isZiped = myDataPath.Substring(myDataPath.Length - 8, 8) = My.Settings.BackupFileExtentionZiped
+                Dim isZiped = BackupFile.Substring(BackupFile.Length - 8, 8) = My.Settings.BackupFileExtentionZiped
                 ' isZiped compares the last 8 characters with the zipped extension, and a shorter
                 ' path throws into the catch below. If the restore fails, the new database stays
                 ' attached and the dialog stays open.
-                If Not res.Restore(myDataPath, isZiped) Then Exit Sub
+                If Not res.Restore(BackupFile, isZiped) Then Exit Sub
                 ' Switching here makes RunScripts and MakeDefCnn work on the new database, so this
                 ' must stay before them.
                 Me.CurrentCnn = newCnn
@@ -76,7 +76,7 @@ Public Class NewDatabaseForm
                 Call MyErrorMsgBox(ex, "", False, EmailErrMsg(ex, System.Reflection.MethodInfo.GetCurrentMethod, ""))
             End Try
         Finally
-            M.Release()
+            Cur.Release()
         End Try
     End Sub
 
@@ -92,9 +92,9 @@ Public Class NewDatabaseForm
                 Throw New MyObjects.UserCanceledException
             End If
         Loop
-        Dim du As New MySqlServer.SQLDataBaseUpdate(CurrentCnn, DataTransferFolder)
+        Dim updater As New MySqlServer.SQLDataBaseUpdate(CurrentCnn, DataTransferFolder)
         ' A failed update throws, which skips MakeDefCnn and the success message.
-        If Not du.Update Then Throw New MyObjects.NullException
+        If Not updater.Update Then Throw New MyObjects.NullException
     End Sub
 
     Private Sub AttachNewDataBase()

@@ -256,7 +256,6 @@ Public Class PackageUpdatesform
                 If Not Path.EndsWith("\") Then
                     Path = Path & "\"
                 End If
-                Dim n As New ArrayList
                 Dim Files() As String = Directory.GetFiles(Path, "*.*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
                     Dim Extension As String = Path_IO.Path.GetExtension(f)
@@ -285,14 +284,14 @@ Public Class PackageUpdatesform
                         ' and does not carry over from the previous one.
                         If NewLays Then
                             Dim dt As DataTable = LayoutsList(Extension.TrimStart("."))
-                            Dim e As Boolean = False
+                            Dim Exists As Boolean = False
                             For Each lr As DataRow In dt.Rows
                                 If lr("LayoutName") = NameWithoutExtension Then
-                                    e = True
+                                    Exists = True
                                     Exit For
                                 End If
                             Next
-                            Add = Not e
+                            Add = Not Exists
                         End If
                         If (Add Or Rep) Then
                             Try
@@ -331,7 +330,6 @@ Public Class PackageUpdatesform
                 If Not Path.EndsWith("\") Then
                     Path = Path & "\"
                 End If
-                Dim n As New ArrayList
                 Dim Files() As String = Directory.GetFiles(Path, "*.*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
                     Dim Extension As String = Path_IO.Path.GetExtension(f)
@@ -353,14 +351,14 @@ Public Class PackageUpdatesform
 
                         If NewLays Then
                             Dim dt As DataTable = LayoutsList(Extension.TrimStart("."))
-                            Dim e As Boolean = False
+                            Dim Exists As Boolean = False
                             For Each lr As DataRow In dt.Rows
                                 If lr("LayoutName") = NameWithoutExtension Then
-                                    e = True
+                                    Exists = True
                                     Exit For
                                 End If
                             Next
-                            Add = Not e
+                            Add = Not Exists
                         End If
                         If (Add Or Rep) Then
                             Try
@@ -387,8 +385,7 @@ Public Class PackageUpdatesform
         ''' Reads the whole file into memory and stores it as the layout data.
         ''' </summary>
         Public Shared Function AddLayoutFileToDataBase(ByVal FilePath As String, ByVal RefID As Integer, ByVal LayoutName As String, Optional ByVal DefaultLayout As Boolean = False, Optional ByVal PreLayout As Boolean = False, Optional ErrorOnDoublicateName As Boolean = True, Optional OldID As Integer = 0) As Integer
-            Dim MS As System.IO.Stream = Nothing
-            MS = New System.IO.MemoryStream(System.IO.File.ReadAllBytes(FilePath))
+            Dim MS As New System.IO.MemoryStream(System.IO.File.ReadAllBytes(FilePath))
             Return AddGridLayoutToDataBase(MS, RefID, LayoutName, DefaultLayout, PreLayout, OldID)
         End Function
 
@@ -428,7 +425,6 @@ Public Class PackageUpdatesform
                 If Not Path.EndsWith("\") Then
                     Path = Path & "\"
                 End If
-                Dim n As New ArrayList
                 Dim Files() As String = Directory.GetFiles(Path, "*.p*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
                     ' The layout name stored and compared is the lower-case file name.
@@ -454,14 +450,14 @@ Public Class PackageUpdatesform
 
                         If NewLays Then
                             Dim dt As DataTable = PrintLayoutsList(Extension.TrimStart("."), True)
-                            Dim e As Boolean = False
+                            Dim Exists As Boolean = False
                             For Each lr As DataRow In dt.Rows
                                 If lr("LayoutName") = NameWithoutExtension Then
-                                    e = True
+                                    Exists = True
                                     Exit For
                                 End If
                             Next
-                            Add = Not e
+                            Add = Not Exists
                         End If
                         If (Add Or Rep) Then
                             Try
@@ -495,7 +491,6 @@ Public Class PackageUpdatesform
                 If Not Path.EndsWith("\") Then
                     Path = Path & "\"
                 End If
-                Dim n As New ArrayList
                 Dim Files() As String = Directory.GetFiles(Path, "*.p*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
                     Dim Extension As String = Path_IO.Path.GetExtension(f.ToLower).Replace(".p", "00")
@@ -516,14 +511,14 @@ Public Class PackageUpdatesform
 
                         If NewLays Then
                             Dim dt As DataTable = PrintLayoutsList(Extension.TrimStart("."), True)
-                            Dim e As Boolean = False
+                            Dim Exists As Boolean = False
                             For Each lr As DataRow In dt.Rows
                                 If lr("LayoutName") = NameWithoutExtension Then
-                                    e = True
+                                    Exists = True
                                     Exit For
                                 End If
                             Next
-                            Add = Not e
+                            Add = Not Exists
                         End If
                         If (Add Or Rep) Then
                             Try
@@ -539,8 +534,7 @@ Public Class PackageUpdatesform
         End Function
 
         Public Shared Function AddPrintLayoutFileToDataBase(ByVal FilePath As String, ByVal RefID As Integer, ByVal LayoutName As String, Optional ByVal DefaultLayout As Boolean = False, Optional ByVal PreLayout As Boolean = False, Optional ErrorOnDoublicateName As Boolean = True, Optional OldID As Integer = 0) As Integer
-            Dim MS As System.IO.Stream = Nothing
-            MS = New System.IO.MemoryStream(System.IO.File.ReadAllBytes(FilePath))
+            Dim MS As New System.IO.MemoryStream(System.IO.File.ReadAllBytes(FilePath))
             Return AddPrintLayoutToDataBase(MS, RefID, LayoutName, DefaultLayout, PreLayout, OldID)
         End Function
 
@@ -585,7 +579,6 @@ Public Class PackageUpdatesform
                 If Not Path.EndsWith("\") Then
                     Path = Path & "\"
                 End If
-                Dim n As New ArrayList
                 ' Lower case like FilterQty: Windows file matching ignores case, Mono's does not.
                 Dim Files() As String = Directory.GetFiles(Path, "*.f*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
@@ -616,14 +609,14 @@ Public Class PackageUpdatesform
                             ' the file name, as ImportFilterToFile stores it.
                             Dim FilterTitle As String = GetFilterFileTitle(f)
                             If FilterTitle = "" Then FilterTitle = NameWithoutExtension
-                            Dim e As Boolean = False
+                            Dim Exists As Boolean = False
                             For Each lr As DataRow In dt.Rows
                                 If lr("DisplayText") = FilterTitle Then
-                                    e = True
+                                    Exists = True
                                     Exit For
                                 End If
                             Next
-                            Add = Not e
+                            Add = Not Exists
                         End If
                         If (Add Or Rep) Then
                             Try
@@ -661,7 +654,6 @@ Public Class PackageUpdatesform
                 If Not Path.EndsWith("\") Then
                     Path = Path & "\"
                 End If
-                Dim n As New ArrayList
                 Dim Files() As String = Directory.GetFiles(Path, "*.f*", SearchOption.TopDirectoryOnly)
                 For Each f As String In Files
                     Dim Extension As String = Path_IO.Path.GetExtension(f.ToLower).Replace(".f", "00")
@@ -687,14 +679,14 @@ Public Class PackageUpdatesform
                             cmd.Dispose()
                             Dim FilterTitle As String = GetFilterFileTitle(f)
                             If FilterTitle = "" Then FilterTitle = NameWithoutExtension
-                            Dim e As Boolean = False
+                            Dim Exists As Boolean = False
                             For Each lr As DataRow In dt.Rows
                                 If lr("DisplayText") = FilterTitle Then
-                                    e = True
+                                    Exists = True
                                     Exit For
                                 End If
                             Next
-                            Add = Not e
+                            Add = Not Exists
                         End If
                         If (Add Or Rep) Then
                             Try
@@ -712,7 +704,6 @@ Public Class PackageUpdatesform
         Public Shared Sub ImportFilterToFile(LayId As Integer, ByVal FileName As String, ByVal FilterName As String, Optional ByVal OverwriteFilterTitle As Boolean = False)
             Dim Fields() As String = {}
             Dim Values() As String = {}
-            Dim FilterTitle As String = ""
             Dim Lines() As String = My.Computer.FileSystem.ReadAllText(FileName).Split({vbCrLf}, StringSplitOptions.None)
             ' Step 2 plus the += 1 inside advances three lines per entry. Without a header, fields
             ' are at 0, 3, 6 and so on. With a header, they are at 1, 4, 7 and so on.
@@ -733,7 +724,6 @@ Public Class PackageUpdatesform
                 Array.Resize(Values, Values.Length + 1)
                 Fields(Fields.Length - 1) = LineStatement
                 Values(Values.Length - 1) = Lines(ScriptIndex + 2)
-                FilterTitle = Lines(ScriptIndex + 1)
                 ScriptIndex += 1
             Next
             CreateFilter(LayId, FilterName, Fields, Values)

@@ -35,8 +35,6 @@ Friend Class RestoreOptionFrm
 
 #End Region
 
-#Region "Backup"
-
 #Region "Restore"
 
     Private Sub RestoreBtn_Click(sender As Object, e As EventArgs) Handles RestoreBtn.Click
@@ -64,8 +62,6 @@ Friend Class RestoreOptionFrm
     Private Sub RestoreServerBox_TextChanged(sender As Object, e As EventArgs) Handles RestoreServerBox.TextChanged
         RestoreDatabaseTxt.Tag = Nothing
     End Sub
-
-#End Region
 
 #End Region
 

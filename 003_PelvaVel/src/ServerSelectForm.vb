@@ -6,7 +6,6 @@ Imports DevExpress.Utils
 
 Friend Class ServerSelectForm
     Private Shared AppCurrentDir As String = myTools.IOTools.AppCurrentDir
-    Private Shared DefaultConnection As MySqlServer.MyConnection
     Private Sub ServerSelectForm_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
         ' Shift+Enter confirms. KeyPreview lets the form see the key before the focused control.
         If Asc(e.KeyChar) = Keys.Enter And My.Computer.Keyboard.ShiftKeyDown Then

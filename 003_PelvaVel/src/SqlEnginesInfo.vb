@@ -156,20 +156,19 @@ Public Class SqlEnginesInfo
     Friend Shared Function ListAllBelroroDBs(ServerName_IP As String) As List(Of BelroroDBList)
         FillSqlServers(True)
         Dim Result As New List(Of BelroroDBList)
-        Dim dta As List(Of BelroroDBList) = Nothing
+        Dim Found As List(Of BelroroDBList) = Nothing
         ' A name of zero or one character scans every server and creates the user. A longer name
         ' scans only the first server whose name matches exactly, without creating it.
         If ServerName_IP.Length > 1 Then
             For Each ds In Servers
                 If ServerName_IP = ds.ServerName Then
-                    Result = (FillBelroroDatabases(ds.ServerName, ds.InstanceName, False))
-                    Return Result
+                    Return FillBelroroDatabases(ds.ServerName, ds.InstanceName, False)
                 End If
             Next
         Else
             For Each ds In Servers
-                dta = FillBelroroDatabases(ds.ServerName, ds.InstanceName, True)
-                If dta.Count > 0 Then Result.AddRange(dta)
+                Found = FillBelroroDatabases(ds.ServerName, ds.InstanceName, True)
+                If Found.Count > 0 Then Result.AddRange(Found)
             Next
         End If
         Return Result
