@@ -1,5 +1,5 @@
-' Picture viewer, written for this project from its caller (PackageUpdatesform's GridLayImg and
-' PrintLayImg previews): shows a package folder's <prefix>*.bmp pictures one at a time.
+' Picture viewer, opened from PackageUpdatesform's GridLayImg and PrintLayImg previews: shows a
+' package folder's <prefix>*.bmp pictures one at a time.
 Friend Class LayImgViewerFrm
 
     Private Files As String() = {}

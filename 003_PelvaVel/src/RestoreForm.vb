@@ -1,6 +1,5 @@
-' Restore window, written for this project from its callers (MainForm's restore switch,
-' RestoreOptionFrm and GarroRen's UpdateForm): restores a backup file into the connection's
-' database through BelroroRestore.
+' Restore window, opened by MainForm's restore switch, RestoreOptionFrm and GarroRen's UpdateForm:
+' restores a backup file into the connection's database through BelroroRestore.
 Imports PelvaVel.MySqlServer
 
 Public Class RestoreForm

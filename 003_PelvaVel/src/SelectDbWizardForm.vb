@@ -1,6 +1,6 @@
-' Database search window, written for this project from its caller (MainForm's
-' DatabaseSelectionWizardBTN): lists the product databases SqlEnginesInfo.ListAllBelroroDBs finds
-' on a server and makes the picked one the default connection.
+' Database search window, opened by MainForm's DatabaseSelectionWizardBTN: lists the product
+' databases SqlEnginesInfo.ListAllBelroroDBs finds on a server and makes the picked one the default
+' connection.
 Friend Class SelectDbWizardForm
 
     Private OwnerForm As Form

@@ -46,12 +46,6 @@ Namespace My.Resources
             End Set
         End Property
         
-        Friend ReadOnly Property aaaaaa() As String
-            Get
-                Return ResourceManager.GetString("aaaaaa", resourceCulture)
-            End Get
-        End Property
-        
         Friend ReadOnly Property AutoUpdateFilterCantLoadFromFile() As String
             Get
                 Return ResourceManager.GetString("AutoUpdateFilterCantLoadFromFile", resourceCulture)
