@@ -13,7 +13,6 @@ Public Class MyDate
         Dim shamsiMonth As Integer = shamsiCal.GetMonth(GDate)
         ' گرفتن روز شمسی
         Dim shamsiDay As Integer = shamsiCal.GetDayOfMonth(GDate)
-        Dim SsamsiD As String = shamsiCal.ToString
         ' ساختن تاریخ شمسی به صورت سال/ماه/روز
         Return String.Format("{0}/{1}/{2}", shamsiYear, shamsiMonth.ToString("00"), shamsiDay.ToString("00"))
 

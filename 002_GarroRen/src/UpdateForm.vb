@@ -330,14 +330,14 @@ Public Class UpdateForm
             ShowHelpMSG()
         End If
 
-        Dim Cmd() As String = LCase(Command).Split("/")
+        Dim CommandAry() As String = LCase(Command).Split("/")
         Dim ServerName As String = Nothing
         Dim DatabaseName As String = Nothing
         Dim DataPath As String = Nothing
 
-        ServerName = FindInArray(Cmd, "sqlserver=")
-        DatabaseName = FindInArray(Cmd, "catalogname=")
-        DataPath = FindInArray(Cmd, "datapath=")
+        ServerName = FindInArray(CommandAry, "sqlserver=")
+        DatabaseName = FindInArray(CommandAry, "catalogname=")
+        DataPath = FindInArray(CommandAry, "datapath=")
 
         Try
             If DataPath IsNot Nothing And DatabaseName IsNot Nothing And ServerName IsNot Nothing Then
@@ -355,7 +355,7 @@ Public Class UpdateForm
 
         End Try
         CurrentCNN = GetDefaultConnection(False)
-        For Each itm As String In Cmd
+        For Each itm As String In CommandAry
             DoCommand(getKey(itm), getParam(itm))
         Next
 
@@ -415,7 +415,7 @@ Public Class UpdateForm
         Return Nothing
     End Function
 
-    Private Sub wizardControl1_SelectedPageChanging(sender As Object, e As WizardPageChangedEventArgs) Handles WizardControl1.SelectedPageChanged
+    Private Sub WizardControl1_SelectedPageChanged(sender As Object, e As WizardPageChangedEventArgs) Handles WizardControl1.SelectedPageChanged
         If e.Page Is wpCreateBackUp Then
 
             If e.Direction = Direction.Forward Then
@@ -571,7 +571,7 @@ Public Class UpdateForm
                     PackageUpdatesform.GridLayout.AutoUpdatePrintLays(UpdateFilesPath & "\" & item, CurrentCNN, True, False, False)
                     PackageUpdatesform.GridLayout.AutoUpdateFilters(UpdateFilesPath & "\" & item, CurrentCNN, True, False, False)
                 Catch ex As Exception
-                    err += 1
+                    ErrorCount += 1
                     OperationUpdateLog += String.Format("Error in version {0} Error Msg:{1}", item, ex.Message) + Environment.NewLine
                 End Try
             Next
@@ -580,10 +580,10 @@ Public Class UpdateForm
         Try
             CopyFile()
         Catch ex As Exception
-            err += 1
+            ErrorCount += 1
             OperationUpdateLog += String.Format("Error in program files Error Msg:{0}", ex.Message) + Environment.NewLine
         Finally
-            If err = 0 Then
+            If ErrorCount = 0 Then
                 CompletionWizardPage1.Text = My.Resources.SuccecfulAction
                 Errormemo.Visible = False
                 WizardControl1.SetNextPage()
@@ -596,12 +596,12 @@ Public Class UpdateForm
         End Try
     End Sub
 
-    Private err As Integer = 0, OperationUpdateLog As String = ""
+    Private ErrorCount As Integer = 0, OperationUpdateLog As String = ""
     Public Sub UpdateSql(ByVal Path As String, ByVal CurrentCnn As MyConnection, ByVal Version As String)
         OperationUpdateLog += String.Format("Update To Version {0}", Version) + Environment.NewLine + Environment.NewLine
         UpdateProgressLBL.Text = String.Format("Update To Version {0}", Version)
         Dim Up As New SQLDataBaseUpdate(CurrentCnn, Path)
-        Dim Lines As Collection = Up.AutoUpdate(UpdatePrsb)
+        Dim Failures As Collection = Up.AutoUpdate(UpdatePrsb)
         Dim FileName As String = UpdateLogPath & "\" & Version & ".txt"
 
         Try
@@ -612,8 +612,8 @@ Public Class UpdateForm
         Catch ex As Exception
         End Try
 
-        If Lines.Count > 0 Then
-            For Each obj In Lines
+        If Failures.Count > 0 Then
+            For Each obj In Failures
                 Dim rs As ScriptResault = obj
                 OperationUpdateLog += String.Format("Ver:{0}   File:{1}   Msg:{2}   date:{3}", Version, rs.ScriptName, rs.Resault, DateTime.Now) + Environment.NewLine + Environment.NewLine
                 Try
@@ -622,14 +622,14 @@ Public Class UpdateForm
                 Catch ex As Exception
 
                 End Try
-                err += 1
+                ErrorCount += 1
             Next
 
         End If
     End Sub
-    Public Function SqlCount(ByVal ul() As String) As Integer
+    Public Function SqlCount(ByVal Versions() As String) As Integer
         Dim sum As Integer = 0
-        For Each item As String In ul
+        For Each item As String In Versions
             sum += System.IO.Directory.GetFiles(UpdateFilesPath & "\" & item, "*.sql").Length
         Next
         Return sum
@@ -641,7 +641,7 @@ Public Class UpdateForm
         IO.Directory.CreateDirectory(UpdateFilesPath & "\BelroroFiles")
         ZipFile.ExtractToDirectory(UpdateFilesPath & "\BelroroFiles.zip", UpdateFilesPath & "\BelroroFiles")
         CreateLog()
-        Dim IsSuccess As Boolean = IIf(err = 0, True, False)
+        Dim IsSuccess As Boolean = (ErrorCount = 0)
         Process.Start(IO.Path.Combine(Application.StartupPath, "UpdateFiles.exe"), IsSuccess.ToString & "$" & OperationUpdateLog)
         Me.Close()
     End Sub
@@ -652,7 +652,7 @@ Public Class UpdateForm
             vw.HID = HID
             vw.OldVersion = DataBaseVersion
             vw.NewVersion = LastVesion
-            vw.IsSuccess = IIf(err = 0, True, False)
+            vw.IsSuccess = (ErrorCount = 0)
             vw.ErrorMessag = OperationUpdateLog
             client.CreateUpdateLog(vw)
         Catch ex As Exception
@@ -660,11 +660,11 @@ Public Class UpdateForm
         End Try
     End Sub
 
-    Public Sub FinishClik() Handles WizardControl1.FinishClick
+    Public Sub WizardControl1_FinishClick() Handles WizardControl1.FinishClick
         Me.Close()
     End Sub
 
-    Public Sub CloseClik() Handles WizardControl1.CancelClick
+    Public Sub WizardControl1_CancelClick() Handles WizardControl1.CancelClick
         Me.Close()
     End Sub
 End Class

@@ -1,6 +1,6 @@
 ' The wait form that UpdateForm's SplashScreenManager shows (UpdateForm.Designer.vb names it as
 ' Global.WaitForm1, so it sits in the global namespace): a plain WinForms form with a
-' "Please wait..." label, standing in for the project's missing wait form.
+' "Please wait..." label.
 Namespace Global
 
     Public Class WaitForm1
